@@ -3,8 +3,8 @@ Imports System.Web
 Imports System.Web.UI
 Imports System.Web.UI.WebControls
 Imports System.Web.UI.HtmlControls
-Imports Cylaza.Sysatro.CAS.Core
-Imports Cylaza.Sysatro.CAS.Domain
+Imports Cylaza.Mediware.CAS.Core
+Imports Cylaza.Mediware.CAS.Domain
 
 Partial Public Class EMR_IPInvestigation
     Inherits System.Web.UI.Page
@@ -16,7 +16,7 @@ Partial Public Class EMR_IPInvestigation
     Protected Sub btnSave_ServerClick(sender As Object, e As EventArgs) Handles btSave.Click
 
         Try
-            Dim objIPDiacharge As New Cylaza.Sysatro.CAS.Domain.IPDischargeBLL
+            Dim objIPDiacharge As New Cylaza.Mediware.CAS.Domain.IPDischargeBLL
             Dim Status As String = objIPDiacharge.CheckDischarge(Request("IPNo"))
             'Check whether patient is discharged 
             If Status <> "" Then

@@ -9,16 +9,6 @@ Namespace ASP
 Partial Public Class emr_ipinvestigation_aspx
     Inherits Global.EMR_IPInvestigation
 
-    '''<summary>
-    '''grdItemSelection control.
-    '''</summary>
-    Protected WithEvents grdItemSelection As Global.System.Web.UI.WebControls.GridView
-
-    '''<summary>
-    '''UpdatePanel3 control.
-    '''</summary>
-    Protected WithEvents UpdatePanel3 As Global.System.Web.UI.UpdatePanel
-
     Public Sub __DataBind__control46(ByVal sender As Object, ByVal e As System.EventArgs)
         Dim literal As DataBoundLiteralControl = CType(sender, DataBoundLiteralControl)
         Dim container As IDataItemContainer = CType(literal.BindingContainer, IDataItemContainer)
