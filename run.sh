@@ -8,10 +8,12 @@ set -euo pipefail
 cd "$(dirname "$0")"
 ROOT=$PWD
 STATE=$ROOT/.run
-# the same ports stand in src/web.config and tests/App.config
-PGPORT=5433
-WEBPORT=8080
-FCGIPORT=9000
+# src/web.config and tests/App.config name these ports; PORT_OFFSET moves all three (and the
+# copies of those files in site/ and tests/bin/) so that two work trees can run side by side
+OFFSET=${PORT_OFFSET:-0}
+PGPORT=$((5433 + OFFSET))
+WEBPORT=$((8080 + OFFSET))
+FCGIPORT=$((9000 + OFFSET))
 PGBIN=$(ls -d /usr/lib/postgresql/*/bin | tail -n 1)
 PSQL="psql -q -v ON_ERROR_STOP=1 -h 127.0.0.1 -p $PGPORT -U postgres"
 
@@ -43,7 +45,7 @@ database() {
 
 # web DATABASE: the site served by fastcgi-mono-server4 behind nginx
 web() {
-    sed -i "s/Database=[a-z_]*;/Database=$1;/" site/web.config
+    sed -i "s/Port=[0-9]*;Database=[a-z_]*;/Port=$PGPORT;Database=$1;/" site/web.config
     mkdir -p "$STATE/nginx"
     nohup fastcgi-mono-server4 /applications=/:"$ROOT/site" /socket=tcp:127.0.0.1:$FCGIPORT \
         >"$STATE/fcgi.log" 2>&1 &
@@ -89,6 +91,7 @@ start)
 test)
     stop; build
     dotnet build -nologo -v q tests/Tests.vbproj
+    sed -i "s/Port=[0-9]*;/Port=$PGPORT;/; s/127.0.0.1:[0-9]*/127.0.0.1:$WEBPORT/" tests/bin/Tests.dll.config
     database cas_test
     web cas_test
     trap stop EXIT
