@@ -132,6 +132,7 @@ Partial Class EMR_IPInvestigation
                     dtDemandInvestigationBilling.Columns.Add("PdCode")
                     dtDemandInvestigationBilling.Columns.Add("Description")
                     dtDemandInvestigationBilling.Columns.Add("CPT")
+                    dtDemandInvestigationBilling.Columns.Add("Outlet")
                     dtDemandInvestigationBilling.Columns.Add("Rate")
                     dtDemandInvestigationBilling.Columns.Add("ReqDate")
                     dtDemandInvestigationBilling.Columns.Add("Remarks")
@@ -312,7 +313,7 @@ Partial Class EMR_IPInvestigation
                                     End If
                                 End If
                             End If
-                        ElseIf hidDurationcheck.Value = "1" Then
+                        ElseIf hidDurationcheck.Value = "1" And CType(grdItem.Rows(rowIndex).FindControl("txtPdCode"), HtmlInputHidden).Value = arr(0).ToString Then
                             If clicknum > 0 Then
                                 RunScript("ShowError('Warning','Procedure " + HttpUtility.JavaScriptStringEncode(HttpUtility.HtmlEncode(arr(1).ToString)) + " already requested  two times not billed yet. ');")
                                 Exit Sub
@@ -541,7 +542,7 @@ Partial Class EMR_IPInvestigation
                     If (CType(row1.FindControl("hdnChecklistmandatItem"), HtmlInputHidden).Value = "Y") Then
                         RunScript("$('#divOverlayAdvice').show();" &
                                        "$('.lblCheclistHead').text('Checklist for " & HttpUtility.JavaScriptStringEncode(CType(row1.FindControl("divItem"), HtmlGenericControl).InnerText.Trim()) & "')")
-                        RunScript("$('#grdItem_divRadChecklist_" & (grdItem.Rows.Count - 1) & "').show();")
+                        RunScript("$('#" & grdItem.Rows(grdItem.Rows.Count - 1).FindControl("divRadChecklist").ClientID & "').show();")
                         RunScript("Adjustpathology();setDatePicker();")
                     End If
                     ' hidResultEntry is reset so the next add prompts about missing results again.

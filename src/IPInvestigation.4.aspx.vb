@@ -21,6 +21,7 @@ Partial Class EMR_IPInvestigation
         dtNewItemGrid.Columns.Add("PdCode")
         dtNewItemGrid.Columns.Add("Description")
         dtNewItemGrid.Columns.Add("CPT")
+        dtNewItemGrid.Columns.Add("Outlet")
         dtNewItemGrid.Columns.Add("Rate")
         dtNewItemGrid.Columns.Add("ReqDate")
         dtNewItemGrid.Columns.Add("Remarks")
@@ -493,9 +494,8 @@ Partial Class EMR_IPInvestigation
                     ' The item text is placed inside a quoted script string. An apostrophe in the
                     ' description would break that script.
                     RunScript("$('#divOverlayAdvice').show();$('.lblCheclistHead').text('Checklist for " & CType(grdItem.Rows(row.RowIndex).FindControl("divItem"), HtmlGenericControl).InnerText.Trim & "')", False)
-                    ' The client id is built from the grid id and the row index. This depends on
-                    ' the generated ids following that pattern.
-                    RunScript("$('#grdItem_divRadChecklist_" & row.RowIndex & "').show();", False)
+                    ' The rendered client id of the row's checklist (Mono puts the row's naming id in it).
+                    RunScript("$('#" & grdItem.Rows(row.RowIndex).FindControl("divRadChecklist").ClientID & "').show();", False)
                     RunScript("Adjustpathology();", False)
                     ' The div must be made visible on the server so it is rendered at all.
                     ' Otherwise the show script above has nothing to find.

@@ -39,6 +39,7 @@ Partial Class EMR_IPInvestigation
             dtDirItem.Columns.Add("PdCode")
             dtDirItem.Columns.Add("Description")
             dtDirItem.Columns.Add("CPT")
+            dtDirItem.Columns.Add("Outlet")
             dtDirItem.Columns.Add("Rate")
 
 
