@@ -72,6 +72,7 @@ Public Class OrderingTests
         page.PostBack("btnAddUnmappedICDProc")
         Assert.That(page.Codes("grdItem"), [Is].EqualTo({"L001", "R001", "L002"}))
         Assert.That(page.RowValue("grdItem", "L002", "hdnActualRate"), [Is].EqualTo("70.00"))
+        Assert.That(page.RowHtml("grdItem", "L002"), Does.Contain("Blood Sugar").And.Contain("82947"))
 
         ' already requested and not billed: Yes adds it for tomorrow; a third copy is refused
         Add(page, "L001")
@@ -261,6 +262,62 @@ Public Class OrderingTests
         Assert.That(page.Fields("txtPrevBiopsy"), [Is].EqualTo("Two years ago"))
         Assert.That(page.Fields("txtDatetime"), [Is].EqualTo("01/12/2026 02:30 PM"))
         Assert.That(page.Html, Does.Contain("$('#tdPrevbiopsydetail').css('display', 'block');"))
+    End Sub
+
+    <Test>
+    Public Sub Rules_BilledMarks_ResultStatus2_AndTheBilledCheckOfASavedItem()
+        Dim opnKey = TestDb.AddConsultation()
+        Dim bll As New IPInvestigationBLL()
+        Assert.That(bll.GetResultcheckedItem("L001", "P1", "IP1"), [Is].EqualTo(0))
+        Dim unbilled = TestDb.AddRequest(opnKey, "L001", 120)
+        Assert.That(bll.GetResultcheckedItem("L001", "P1", "IP1"), [Is].EqualTo(1))
+        Dim billed = TestDb.AddRequest(opnKey, "L001", 120, billed:=True)
+        Assert.That(bll.CheckItemBilled("L001", "P1", "IP1").Rows.Cast(Of DataRow)().Select(Function(r) r("MARK")), [Is].EqualTo({"N", "Y"}))
+        Assert.That(bll.GetResultcheckedItem("L001", "P1", "IP1"), [Is].EqualTo(2))
+        Assert.That(bll.CheckItemBilling("L001", "", "D1", "P1", CStr(billed), 0), [Is].EqualTo("Y"))
+        Assert.That(bll.CheckItemBilling("L001", "", "D1", "P1", "", 0), [Is].EqualTo("N"))
+        TestDb.Execute("INSERT INTO invgst_result (pr_slno, result_date) VALUES (@pr, LOCALTIMESTAMP)", "pr", billed)
+        Assert.That(bll.GetResultcheckedItem("L001", "P1", "IP1"), [Is].EqualTo(1))
+        ' a cancelled bill leaves the request unbilled; a removed request is not counted
+        TestDb.Execute("UPDATE ip_bill_item SET cancelled = 'Y'")
+        TestDb.Execute("UPDATE ip_invgst_request SET removed = 'Y' WHERE pr_slno = @pr", "pr", unbilled)
+        Assert.That(bll.CheckItemBilled("L001", "P1", "IP1").Rows.Cast(Of DataRow)().Select(Function(r) r("MARK")), [Is].EqualTo({"N"}))
+        Assert.That(bll.CheckItemBilling("L001", "", "D1", "P1", CStr(billed), 0), [Is].EqualTo("N"))
+    End Sub
+
+    <Test>
+    Public Sub Rules_TheRepeatIntervalCountsDays_AndAnUnsavedCopyIsTakenOnceForTomorrow()
+        TestDb.Execute("UPDATE procedure_master SET repeat_duration = 7 WHERE pd_code IN ('L002', 'L003')")
+        TestDb.AddBill("L003", Nothing, 8)
+        TestDb.Execute("INSERT INTO ip_bill_item (bill_no, pt_no, ip_no, pd_code, bill_date) " &
+                       "VALUES ('B2', 'P1', 'IP1', 'L002', LOCALTIMESTAMP - interval '6 days 23 hours')")
+        Dim page As New PageClient()
+        page.Open()
+        Add(page, "L003")
+        Assert.That(page.Html, Does.Not.Contain("$('#dialogDurationconfirm').dialog('open');"))
+        Add(page, "L002")
+        Assert.That(page.Html, Does.Contain("$('#dialogDurationconfirm').dialog('open');").And.Contain("7 days"))
+        Assert.That(page.Codes("grdItem"), [Is].EqualTo({"L003"}))
+
+        Add(page, "L003")
+        Assert.That(page.Codes("grdItem"), [Is].EqualTo({"L003", "L003"}))
+        Assert.That(page.Fields("grdItem$ctl03$txtfuturedate"), [Is].EqualTo(Tomorrow))
+        Add(page, "L003")
+        Assert.That(page.Html, Does.Contain("Procedure Lipid Profile already requested  two times not billed yet."))
+        Assert.That(page.Codes("grdItem").Count, [Is].EqualTo(2))
+    End Sub
+
+    <Test>
+    Public Sub Rules_ApplyAllLeavesTheClickedNewRowsDate()
+        Dim page As New PageClient()
+        page.Open()
+        Add(page, "L001")
+        page.Fields("hdnApplyAll") = "Y"
+        Click(page, "L001", "btnfuturereq")
+        Assert.That(page.RowValue("grdItem", "L001", "txtfuturedate"), [Is].Empty)
+        Assert.That(page.Fields("hdnApplyAll"), [Is].EqualTo("N"))
+        Click(page, "L001", "btnfuturereq")
+        Assert.That(page.RowValue("grdItem", "L001", "txtfuturedate"), [Is].EqualTo(Tomorrow))
     End Sub
 
 End Class
