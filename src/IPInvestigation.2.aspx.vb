@@ -219,8 +219,8 @@ Partial Public Class EMR_IPInvestigation
             If hdnItemCode <> "" Then
                 hdnItemCode = "[PdCode] not in (" & hdnItemCode & ")"
                 ' The filter reads like "[PdCode] not in ('A','B')", so items already in grdItem
-                ' drop out of the list. Select returns an array of rows, not a table.
-                grdItemSelection.DataSource = dtMasterItems.Select(hdnItemCode)
+                ' drop out of the table's view, which the grid binds below.
+                dtMasterItems.DefaultView.RowFilter = hdnItemCode
             Else
                 grdItemSelection.DataSource = dtMasterItems
             End If

@@ -52,6 +52,9 @@ Public Class OrderingTests
         Add(page, "T001")
         Assert.That(page.RowHtml("grdItem", "T001"), Does.Match("txtRemarks[^>]*class="" Dictionary Mandatory"""))
         Assert.That(page.Text("lblUnbilledAmt"), [Is].EqualTo("4,600.00"))
+        ' the next load of the catalogue leaves out what the order holds
+        page.PostBack("btnSearch")
+        Assert.That(page.Codes("grdItemSelection"), Has.No.Member("L001").And.No.Member("L003").And.Member("L002"))
     End Sub
 
     <Test>
