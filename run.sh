@@ -97,7 +97,7 @@ test)
     trap stop EXIT
     runner=$(ls ~/.nuget/packages/nunit.consolerunner/*/tools/nunit3-console.exe | tail -n 1)
     set +e
-    mono "$runner" tests/bin/Tests.dll --noresult --work="$STATE" | tee "$STATE/tests.log"
+    mono "$runner" tests/bin/Tests.dll --inprocess --noresult --work="$STATE" | tee "$STATE/tests.log"
     code=${PIPESTATUS[0]}
     set -e
     # the runner's summary: "Test Count: N, Passed: N, Failed: N, ..."
