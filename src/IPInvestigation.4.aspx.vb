@@ -26,6 +26,7 @@ Partial Class EMR_IPInvestigation
         dtNewItemGrid.Columns.Add("Remarks")
         dtNewItemGrid.Columns.Add("Scheme")
         dtNewItemGrid.Columns.Add("ApprovalRequired")
+        dtNewItemGrid.Columns.Add("Outlet")
         dtNewItemGrid.Columns.Add("OutletCode")
         dtNewItemGrid.Columns.Add("ApprovalStatus")
         dtNewItemGrid.Columns.Add("Billed")
