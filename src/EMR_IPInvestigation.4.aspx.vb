@@ -23,7 +23,7 @@ Partial Public Class EMR_IPInvestigation
                 ' A non-empty status from CheckDischarge means the patient is discharged. The save
                 ' is refused and the button is disabled on the client.
                 RunScript("ShowError('Warning','Patient Already Discharged');", False)
-                RunScript("$('#btnSave').attr('disabled', 'disabled'); ", True)
+                RunScript("$('#btSave').attr('disabled', 'disabled'); ", True)
                 ' Returning here stops SaveInvestigation from running for a discharged patient.
                 Return
             End If
@@ -61,7 +61,7 @@ Partial Public Class EMR_IPInvestigation
     Private Sub RunScript(ByVal Script As Global.System.String, Optional ByVal addScriptTag As Boolean = False)
         If addScriptTag = True Then
             ' With addScriptTag the script waits for document ready, so it can use elements such
-            ' as #btnSave and #MaxLimitDiv that may not exist yet when the block runs.
+            ' as #btSave and #MaxLimitDiv that may not exist yet when the block runs.
             Script = "$(document).ready(function() {   " & Script & "});"
         End If
 

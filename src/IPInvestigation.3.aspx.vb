@@ -57,7 +57,7 @@ Partial Class EMR_IPInvestigation
                     dtPrimaryDiagnosis = objIPDiagBll.CheckPrimaryDiagnosis(Request("IpNo"))
                     If dtPrimaryDiagnosis.Rows.Count = 0 Then
                         RunScript("ShowError('Warning','Investigation not allowed without principal diagnosis.');", True)
-                        RunScript("$('input, select,  textarea, #btnPrint, #btnSave').attr('disabled','disabled');", True)
+                        RunScript("$('input, select,  textarea, #btnShowPrint, #btSave').attr('disabled','disabled');", True)
                     End If
                 End If
 
@@ -106,7 +106,7 @@ Partial Class EMR_IPInvestigation
                     dtPrimaryDiagnosis = objIPDiagBll.CheckPrimaryDiagnosis(Request("IpNo"))
                     If dtPrimaryDiagnosis.Rows.Count = 0 Then
                         RunScript("ShowError('Warning','Investigation not allowed without principal diagnosis.');", True)
-                        RunScript("$('input, select,  textarea, #btnPrint, #btnSave').attr('disabled','disabled');", True)
+                        RunScript("$('input, select,  textarea, #btnShowPrint, #btSave').attr('disabled','disabled');", True)
                     End If
                 End If
 
@@ -126,6 +126,10 @@ Partial Class EMR_IPInvestigation
                 Status.ColumnName = "Status"
                 Status.DefaultValue = "Saved"
                 dt.Columns.Add(Status)
+                lblUnbilledAmt.Text = FormatNumber(0, CInt(_decimalCount))
+                lblBilledAmt.Text = FormatNumber(0, CInt(_decimalCount))
+                txtSchemeAmount.Value = FormatNumber(0, CInt(_decimalCount))
+                txtSchemeAmtOther.Value = FormatNumber(0, CInt(_decimalCount))
 
                 grdItem.DataSource = dt
                 grdItem.DataBind()
