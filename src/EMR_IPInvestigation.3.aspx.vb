@@ -53,7 +53,7 @@ Partial Public Class EMR_IPInvestigation
                 ipInv.Remarks = ipInv.Remarks.Replace("'", "''")
 
                 ipInv.OutletCode = DirectCast(grdItem.Rows(ct).FindControl("txtOutletCode"), HtmlInputHidden).Value
-                If Val(lblMaxCreditLimit.Text) < Val(txtTotalSchemeAmount.Value) And Val(lblMaxCreditLimit.Text) > 0 And DirectCast(grdItem.Rows(ct).FindControl("txtScheme"), HtmlInputHidden).Value = "I" Then
+                If Val(lblMaxCreditLimit.Text) < CDbl(txtTotalSchemeAmount.Value) And Val(lblMaxCreditLimit.Text) > 0 And DirectCast(grdItem.Rows(ct).FindControl("txtScheme"), HtmlInputHidden).Value = "I" Then
                     ipInv.ApprovalReq = True
                 ElseIf Me.hdnInsuranceNo.Value <> "" Then
                     ipInv.ApprovalReq = IIf(DirectCast(grdItem.Rows(ct).FindControl("txtApprovalRequired"), HtmlInputHidden).Value = "Y", True, False)

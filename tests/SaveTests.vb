@@ -100,7 +100,8 @@ Public Class SaveTests
         Assert.That(items.Cast(Of DataRow).Select(Function(r) r("approval_required") & r("doc_rate_edited")), [Is].EqualTo({"NN", "YN", "NY", "NN"}))
         Assert.That(items(2)("rate"), [Is].EqualTo(400D))
 
-        TestDb.Execute("UPDATE insurance SET ip_max_limit = 100")
+        ' over the limit of 1000 (insured total 1,690.00), every insured item needs approval
+        TestDb.Execute("INSERT INTO scheme_rate (sc_code, pd_code, rc_code, ip_rate) VALUES ('SC1', 'R001', 'RC1', 1500)")
         page.Open()
         Add(page, "R001")
         page.PostBack("btSave")
