@@ -73,7 +73,7 @@ http {
 EOF
     nginx -c "$STATE/nginx.conf" -p "$STATE/nginx" -e "$STATE/nginx/error.log"
     for _ in $(seq 60); do
-        curl -s -o /dev/null "http://127.0.0.1:$WEBPORT/SignIn.aspx" && return 0
+        curl -sf -o /dev/null "http://127.0.0.1:$WEBPORT/SignIn.aspx" && return 0
         sleep 1
     done
     echo "the site did not answer; see $STATE/fcgi.log" >&2

@@ -138,7 +138,6 @@ Partial Class EMR_IPInvestigation
                     dtDemandInvestigationBilling.Columns.Add("Remarks")
                     dtDemandInvestigationBilling.Columns.Add("Scheme")
                     dtDemandInvestigationBilling.Columns.Add("ApprovalRequired")
-                    dtDemandInvestigationBilling.Columns.Add("Outlet")
                     dtDemandInvestigationBilling.Columns.Add("OutletCode")
                     dtDemandInvestigationBilling.Columns.Add("ApprovalStatus")
                     dtDemandInvestigationBilling.Columns.Add("Billed")

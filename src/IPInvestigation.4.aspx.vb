@@ -27,7 +27,6 @@ Partial Class EMR_IPInvestigation
         dtNewItemGrid.Columns.Add("Remarks")
         dtNewItemGrid.Columns.Add("Scheme")
         dtNewItemGrid.Columns.Add("ApprovalRequired")
-        dtNewItemGrid.Columns.Add("Outlet")
         dtNewItemGrid.Columns.Add("OutletCode")
         dtNewItemGrid.Columns.Add("ApprovalStatus")
         dtNewItemGrid.Columns.Add("Billed")
