@@ -28,6 +28,7 @@ Public Class SaveTests
         page.ClickImage(page.RowField("grdItem", "L005", "btnPathRequest"))
         page.Fields("rbtnlrequesttype") = "C"
         page.Fields("txtSpecimen") = "Liver core"
+        page.Fields("txtDatetime") = "01/12/2026 02:30 PM"
         page.PostBack("btnSavePathRequest")
         page.Fields(page.RowField("grdItem", "R002", "hdnPlain")) = "Y"
         page.Fields(page.RowField("grdItem", "T001", "txtRemarks")) = "Twice daily"
@@ -45,7 +46,9 @@ Public Class SaveTests
         Assert.That(header(0)("other_invgst"), [Is].EqualTo("Repeat if febrile"))
         Dim items = Requests().Rows
         Assert.That(items.Count, [Is].EqualTo(4))
-        Assert.That(TestDb.Scalar("SELECT specimen FROM ip_pathology_request p JOIN ip_invgst_request r USING (pr_slno) WHERE r.pd_code = 'L005'"), [Is].EqualTo("Liver core"))
+        Dim request = TestDb.Table("SELECT specimen, path_date FROM ip_pathology_request p JOIN ip_invgst_request r USING (pr_slno) WHERE r.pd_code = 'L005'").Rows(0)
+        Assert.That(request("specimen"), [Is].EqualTo("Liver core"))
+        Assert.That(request("path_date"), [Is].EqualTo(New Date(2026, 12, 1, 14, 30, 0)))
         Assert.That(TestDb.Scalar("SELECT plain FROM ip_rad_checklist p JOIN ip_invgst_request r USING (pr_slno) WHERE r.pd_code = 'R002'"), [Is].EqualTo("Y"))
 
         ' a second save edits and removes, and adds nothing twice
