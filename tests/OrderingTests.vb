@@ -8,10 +8,6 @@ Public Class OrderingTests
         TestDb.Reset()
     End Sub
 
-    Private Shared Sub Add(ByVal page As PageClient, ByVal pdCode As String)
-        page.ClickImage(page.RowField("grdItemSelection", pdCode, "btnAdd"))
-    End Sub
-
     Private Shared Sub Click(ByVal page As PageClient, ByVal pdCode As String, ByVal button As String)
         page.ClickImage(page.RowField("grdItem", pdCode, button))
     End Sub
@@ -35,7 +31,7 @@ Public Class OrderingTests
         Dim page As New PageClient()
         page.Open()
         Assert.That(page.Html, Does.Contain("$('#MaxLimitDiv').removeClass('MaxLimit');"))
-        Add(page, "L001")
+        page.Add("L001")
         Assert.That(page.Codes("grdItem"), [Is].EqualTo({"L003", "L001"}))
         Assert.That(page.RowValue("grdItem", "L001", "hdnStatus"), [Is].EqualTo("New"))
         Assert.That(page.RowValue("grdItem", "L001", "ddlPriority"), [Is].EqualTo("L"))
@@ -45,11 +41,11 @@ Public Class OrderingTests
         Assert.That(page.Text("lblBilledAmt"), [Is].EqualTo("0.00"))
         Assert.That(page.Html, Does.Contain("$('#MaxLimitDiv').addClass('MaxLimit');"))
 
-        Add(page, "R002")
+        page.Add("R002")
         Dim shown = Regex.Match(page.Html, "\$\('#(grdItem_\w+)'\)\.show\(\);")
         Assert.That(page.RowHtml("grdItem", "R002"), Does.Contain("id=""" & shown.Groups(1).Value & """").And.Contain("divRadChecklist"))
         Assert.That(page.Html, Does.Contain("Checklist for CT Abdomen"))
-        Add(page, "T001")
+        page.Add("T001")
         Assert.That(page.RowHtml("grdItem", "T001"), Does.Match("txtRemarks[^>]*class="" Dictionary Mandatory"""))
         Assert.That(page.Text("lblUnbilledAmt"), [Is].EqualTo("4,600.00"))
         ' the next load of the catalogue leaves out what the order holds
@@ -69,7 +65,7 @@ Public Class OrderingTests
         page.Open()
 
         ' not mapped to today's diagnoses (D50.9 maps L001 only)
-        Add(page, "L002")
+        page.Add("L002")
         Assert.That(page.Html, Does.Contain("DisplayUnmappedICDProcAlert()"))
         Assert.That(page.Codes("grdItem"), [Is].EqualTo({"L001", "R001"}))
         page.PostBack("btnAddUnmappedICDProc")
@@ -78,24 +74,24 @@ Public Class OrderingTests
         Assert.That(page.RowHtml("grdItem", "L002"), Does.Contain("Blood Sugar").And.Contain("82947"))
 
         ' already requested and not billed: Yes adds it for tomorrow; a third copy is refused
-        Add(page, "L001")
+        page.Add("L001")
         Assert.That(page.Html, Does.Contain("$('#dialogbilledconfirm').dialog('open');"))
         Confirm(page, "hidUnbilledEntry", "btnhidItemCommand")
         Assert.That(page.Codes("grdItem"), [Is].EqualTo({"L001", "R001", "L002", "L001"}))
         Assert.That(page.Fields("grdItem$ctl05$txtfuturedate"), [Is].EqualTo(Tomorrow))
-        Add(page, "L001")
+        page.Add("L001")
         Assert.That(page.Html, Does.Contain("Procedure Blood Count already requested  two times not billed yet."))
         Assert.That(page.Codes("grdItem").Count, [Is].EqualTo(4))
 
         ' billed and its result not entered
         TestDb.Execute("UPDATE doctor_settings SET show_proc_via_icd = false")
-        Add(page, "R001")
+        page.Add("R001")
         Assert.That(page.Html, Does.Contain("$('#dialogconfirm').dialog('open');"))
         Confirm(page, "hidResultEntry", "btnhidItemCommand")
         Assert.That(page.Codes("grdItem").Last(), [Is].EqualTo("R001"))
 
         ' inside the repeat interval (7 days, billed 3 days ago)
-        Add(page, "L003")
+        page.Add("L003")
         Assert.That(page.Html, Does.Contain("$('#dialogDurationconfirm').dialog('open');"))
         Assert.That(page.Codes("grdItem"), Has.No.Member("L003"))
         Confirm(page, "hidDurationcheck", "btnhidItemCommand")
@@ -112,7 +108,7 @@ Public Class OrderingTests
         page.Open()
         page.Fields("rbtnlType") = "7"
         page.PostBack("rbtnlType$5")
-        Add(page, "TP01")
+        page.Add("TP01")
         ' L002 is billed without a result: the run stops there, L001 was skipped
         Assert.That(page.Html, Does.Contain("$('#dialogconfirm').dialog('open');"))
         Assert.That(page.Fields("hidIndex"), [Is].EqualTo("1"))
@@ -129,7 +125,7 @@ Public Class OrderingTests
         page.Open()
         page.Fields("rbtnlType") = "7"
         page.PostBack("rbtnlType$5")
-        Add(page, "TP01")
+        page.Add("TP01")
         Assert.That(page.Html, Does.Contain("DisplayUnmappedTemplatedICDProcAlert()"))
         Assert.That(page.Codes("grdItem"), [Is].EqualTo({"L001"}))
         page.PostBack("btnAddTempMappedIcdPro")
@@ -144,7 +140,7 @@ Public Class OrderingTests
         TestDb.AddRequest(opnKey, "L003", 380)
         Dim page As New PageClient()
         page.Open()
-        Add(page, "T001")
+        page.Add("T001")
         Click(page, "T001", "btnRemove")
         Assert.That(page.Codes("grdItem"), [Is].EqualTo({"L001", "L003"}))
         Click(page, "L003", "btnRemove")
@@ -166,7 +162,7 @@ Public Class OrderingTests
         TestDb.AddRequest(opnKey, "L003", 380)
         Dim page As New PageClient()
         page.Open()
-        Add(page, "T001")
+        page.Add("T001")
         Click(page, "L003", "btnfuturereq")
         Assert.That(page.RowValue("grdItem", "L003", "txtfuturedate"), [Is].EqualTo(Tomorrow))
         Assert.That(page.RowValue("grdItem", "T001", "txtfuturedate"), [Is].Empty)
@@ -210,15 +206,15 @@ Public Class OrderingTests
     Public Sub J14_TheRowsChecklistOpensAndItsAnswersStayWithTheRow()
         Dim page As New PageClient()
         page.Open()
-        Add(page, "R002")
-        Add(page, "L001")
+        page.Add("R002")
+        page.Add("L001")
         Click(page, "R002", "btnRadChecklist")
         Dim shown = Regex.Match(page.Html, "\$\('#(grdItem_\w+)'\)\.show\(\);")
         Assert.That(page.RowHtml("grdItem", "R002"), Does.Contain("<div id=""" & shown.Groups(1).Value & """"))
         Assert.That(shown.Groups(1).Value, Does.Contain("divRadChecklist"))
         page.Fields(page.RowField("grdItem", "R002", "hdnPlain")) = "Y"
         page.Fields(page.RowField("grdItem", "R002", "hdnIVContrast")) = "N"
-        Add(page, "T001")
+        page.Add("T001")
         Assert.That(page.RowValue("grdItem", "R002", "hdnPlain"), [Is].EqualTo("Y"))
         Assert.That(page.RowValue("grdItem", "R002", "hdnIVContrast"), [Is].EqualTo("N"))
         Assert.That(page.Fields.ContainsKey(page.RowField("grdItem", "R002", "chkPlainYes")), [Is].True)
@@ -229,7 +225,7 @@ Public Class OrderingTests
     Public Sub J15_ThePathologyFormOpensBlankWithTheDiagnoses_NeedsATypeAndDetail_AndKeepsTheEntry()
         Dim page As New PageClient()
         page.Open()
-        Add(page, "L005")
+        page.Add("L005")
         Click(page, "L005", "btnPathRequest")
         Assert.That(page.Html, Does.Contain("$('#divPathologyExam').show();"))
         Assert.That(page.Fields("txtDiagnosis"), Does.Contain("Anaemia(D50.9)"))
@@ -296,16 +292,16 @@ Public Class OrderingTests
                        "VALUES ('B2', 'P1', 'IP1', 'L002', LOCALTIMESTAMP - interval '6 days 23 hours')")
         Dim page As New PageClient()
         page.Open()
-        Add(page, "L003")
+        page.Add("L003")
         Assert.That(page.Html, Does.Not.Contain("$('#dialogDurationconfirm').dialog('open');"))
-        Add(page, "L002")
+        page.Add("L002")
         Assert.That(page.Html, Does.Contain("$('#dialogDurationconfirm').dialog('open');").And.Contain("7 days"))
         Assert.That(page.Codes("grdItem"), [Is].EqualTo({"L003"}))
 
-        Add(page, "L003")
+        page.Add("L003")
         Assert.That(page.Codes("grdItem"), [Is].EqualTo({"L003", "L003"}))
         Assert.That(page.Fields("grdItem$ctl03$txtfuturedate"), [Is].EqualTo(Tomorrow))
-        Add(page, "L003")
+        page.Add("L003")
         Assert.That(page.Html, Does.Contain("Procedure Lipid Profile already requested  two times not billed yet."))
         Assert.That(page.Codes("grdItem").Count, [Is].EqualTo(2))
     End Sub
@@ -314,7 +310,7 @@ Public Class OrderingTests
     Public Sub Rules_ApplyAllLeavesTheClickedNewRowsDate()
         Dim page As New PageClient()
         page.Open()
-        Add(page, "L001")
+        page.Add("L001")
         page.Fields("hdnApplyAll") = "Y"
         Click(page, "L001", "btnfuturereq")
         Assert.That(page.RowValue("grdItem", "L001", "txtfuturedate"), [Is].Empty)

@@ -7,10 +7,6 @@ Public Class SaveTests
         TestDb.Reset()
     End Sub
 
-    Private Shared Sub Add(ByVal page As PageClient, ByVal pdCode As String)
-        page.ClickImage(page.RowField("grdItemSelection", pdCode, "btnAdd"))
-    End Sub
-
     Private Shared Function Requests() As DataTable
         Return TestDb.Table("SELECT pd_code, item_slno, rate, remarks, priority, removed, approval_required, doc_rate_edited, von_slno " &
                             "FROM ip_invgst_request ORDER BY pr_slno")
@@ -20,10 +16,10 @@ Public Class SaveTests
     Public Sub J16_SaveWritesTheOrderAndReloadsItAsSaved()
         Dim page As New PageClient()
         page.Open()
-        Add(page, "L002")
-        Add(page, "L005")
-        Add(page, "R002")
-        Add(page, "T001")
+        page.Add("L002")
+        page.Add("L005")
+        page.Add("R002")
+        page.Add("T001")
         ' the biopsy's pathology request form waits for the order's Save
         page.ClickImage(page.RowField("grdItem", "L005", "btnPathRequest"))
         page.Fields("rbtnlrequesttype") = "C"
@@ -68,8 +64,8 @@ Public Class SaveTests
         page.Open()
         page.PostBack("btSave")
         Assert.That(page.Html, Does.Contain("ShowError('Warning','No Procedures Selected.');"))
-        Add(page, "T001")
-        Add(page, "R002")
+        page.Add("T001")
+        page.Add("R002")
         page.PostBack("btSave")
         Assert.That(page.Html, Does.Contain("ShowError('Warning','Remarks Required.');"))
         page.Fields(page.RowField("grdItem", "T001", "txtRemarks")) = "Twice daily"
@@ -91,10 +87,10 @@ Public Class SaveTests
     Public Sub J16_InsuredItemsOverTheCreditLimitNeedApprovalAndAChangedRateIsMarkedEdited()
         Dim page As New PageClient()
         page.Open()
-        Add(page, "L001")
-        Add(page, "L002")
-        Add(page, "L003")
-        Add(page, "T001")
+        page.Add("L001")
+        page.Add("L002")
+        page.Add("L003")
+        page.Add("T001")
         page.Fields(page.RowField("grdItem", "L003", "txtRate")) = "400"
         page.Fields(page.RowField("grdItem", "T001", "txtRemarks")) = "Once"
         page.PostBack("btSave")
@@ -106,7 +102,7 @@ Public Class SaveTests
         ' over the limit of 1000 (insured total 1,690.00), every insured item needs approval
         TestDb.Execute("INSERT INTO scheme_rate (sc_code, pd_code, rc_code, ip_rate) VALUES ('SC1', 'R001', 'RC1', 1500)")
         page.Open()
-        Add(page, "R001")
+        page.Add("R001")
         page.PostBack("btSave")
         Assert.That(page.Html, Does.Contain("ShowSuccess();"))
         items = Requests().Rows
@@ -121,10 +117,10 @@ Public Class SaveTests
                     "&VOD_CALLDATE=15/12/2026%2010:30:00%20PM&DblVerifyChk=Y&DblVerifyUser=U2&EyeWitnessChk=N&EyeWitnessUser=U3"
         Dim page As New PageClient()
         page.Open(query)
-        Add(page, "L002")
+        page.Add("L002")
         page.PostBack("btSave")
         Assert.That(page.Html, Does.Contain("window.parent.$('#hidReqNo').val(1);"))
-        Add(page, "R002")
+        page.Add("R002")
         page.Fields(page.RowField("grdItem", "R002", "hdnPlain")) = "Y"
         page.PostBack("btSave")
         Assert.That(page.Text("lblUnbilledAmt"), [Is].EqualTo("4,070.00"))

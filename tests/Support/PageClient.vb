@@ -41,6 +41,11 @@ Public Class PageClient
         Read(Send(_url, form))
     End Sub
 
+    ''' <summary>A click on the Add button of the catalogue row of procedure pdCode.</summary>
+    Public Sub Add(ByVal pdCode As String)
+        ClickImage(RowField("grdItemSelection", pdCode, "btnAdd"))
+    End Sub
+
     ''' <summary>The form field name of the control with this ID in the row showing procedure pdCode.</summary>
     Public Function RowField(ByVal grid As String, ByVal pdCode As String, ByVal id As String) As String
         Dim codeField As String = If(grid = "grdItem", "txtPdCode", "hidPdCode")
