@@ -18,6 +18,16 @@ Public Class OrderingTests
         page.PostBack(button)
     End Sub
 
+    ''' <summary>The screen opened on a saved order of L001 (120) and L003 (380); l001 gets L001's PRSlno.</summary>
+    Private Shared Function OpenSavedOrder(ByRef l001 As Long) As PageClient
+        Dim opnKey = TestDb.AddConsultation()
+        l001 = TestDb.AddRequest(opnKey, "L001", 120)
+        TestDb.AddRequest(opnKey, "L003", 380)
+        Dim page As New PageClient()
+        page.Open()
+        Return page
+    End Function
+
     Private Shared ReadOnly Property Tomorrow As String
         Get
             Return Date.Now.AddDays(1).ToString("dd/MM/yyyy")
@@ -135,11 +145,8 @@ Public Class OrderingTests
 
     <Test>
     Public Sub J11_RemoveDropsAnUnsavedRow_MarksASavedUnbilledRowRemoved_AndKeepsABilledOne()
-        Dim opnKey = TestDb.AddConsultation()
-        Dim l001 = TestDb.AddRequest(opnKey, "L001", 120)
-        TestDb.AddRequest(opnKey, "L003", 380)
-        Dim page As New PageClient()
-        page.Open()
+        Dim l001 As Long
+        Dim page = OpenSavedOrder(l001)
         page.Add("T001")
         Click(page, "T001", "btnRemove")
         Assert.That(page.Codes("grdItem"), [Is].EqualTo({"L001", "L003"}))
@@ -157,11 +164,8 @@ Public Class OrderingTests
 
     <Test>
     Public Sub J12_FutureTogglesSavedAndNewUnbilledRowsBetweenNowAndTomorrow_NotABilledOne()
-        Dim opnKey = TestDb.AddConsultation()
-        Dim l001 = TestDb.AddRequest(opnKey, "L001", 120)
-        TestDb.AddRequest(opnKey, "L003", 380)
-        Dim page As New PageClient()
-        page.Open()
+        Dim l001 As Long
+        Dim page = OpenSavedOrder(l001)
         page.Add("T001")
         Click(page, "L003", "btnfuturereq")
         Assert.That(page.RowValue("grdItem", "L003", "txtfuturedate"), [Is].EqualTo(Tomorrow))
@@ -182,11 +186,8 @@ Public Class OrderingTests
 
     <Test>
     Public Sub J13_PriorityIsKept_UnlessTheSavedItemIsBilled_ThenItGoesBackAndLocks()
-        Dim opnKey = TestDb.AddConsultation()
-        Dim l001 = TestDb.AddRequest(opnKey, "L001", 120)
-        TestDb.AddRequest(opnKey, "L003", 380)
-        Dim page As New PageClient()
-        page.Open()
+        Dim l001 As Long
+        Dim page = OpenSavedOrder(l001)
         Dim field = page.RowField("grdItem", "L003", "ddlPriority")
         page.Fields(field) = "H"
         page.PostBack(field)

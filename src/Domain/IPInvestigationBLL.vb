@@ -186,8 +186,7 @@ Namespace Cylaza.Mediware.CAS.Domain
                     r.remarks AS ""Remarks"",
                     CASE WHEN r.insurance_covered = 'Y' THEN 'I' WHEN COALESCE(r.sc_code, '') <> '' THEN 'Y' ELSE 'N' END AS ""Scheme"",
                     r.approval_required AS ""ApprovalRequired"", r.approval_status AS ""ApprovalStatus"",
-                    CASE WHEN EXISTS (SELECT 1 FROM ip_bill_item b WHERE b.pr_slno = r.pr_slno AND b.cancelled = 'N')
-                         THEN 'Y' ELSE 'N' END AS ""Billed"",
+                    CASE WHEN " & BilledSql & " THEN 'Y' ELSE 'N' END AS ""Billed"",
                     r.item_slno::text AS ""ItemSlno"",
                     p.pd_desc AS ""PROCNAME"",
                     CASE WHEN EXISTS (SELECT 1 FROM invgst_result s WHERE s.pr_slno = r.pr_slno) THEN 'Y' ELSE 'N' END AS ""LabStatus"",
