@@ -259,7 +259,8 @@ Partial Public Class EMR_IPInvestigation
                             dtDiagnosisDBDtls = objLoadDataBLL.GetItemsByICDMapping(dtICDList, InvType, Request("DoCode"), False, strSchemeCode, strRoomCode, IpInsuranceCover, txtSearch.Value, Session("HoCode").ToString().Trim(), IIf(objSettingsDto.AnyWhereSearch = False, "S", ""), "I", hdnShowDesc.Value)
                         End If
 
-                        For Each drDoctor As DataRow In dtMasterItems.Rows
+                        ' Select() passes over the rows that the scheme filter deleted.
+                        For Each drDoctor As DataRow In dtMasterItems.Select()
 
                             ' A row is a suggestion only when its PDCode is among the items mapped
                             ' to today's ICD codes.
