@@ -117,9 +117,9 @@ Partial Class EMR_IPInvestigation
 
                             drn("LabStatus") = CType(grdItem.Rows(i).FindControl("txtLabStatus"), HtmlInputHidden).Value
                             drn("FUTUREDATE") = CType(grdItem.Rows(i).FindControl("txtfuturedate"), HtmlInputText).Value
-                            ' Here the future flag comes from whether the date box is hidden, not
-                            ' from whether it holds a date.
-                            If (CType(grdItem.Rows(i).FindControl("txtfuturedate"), HtmlInputText).Style("display") = "none") Then
+                            ' Here the future flag comes from the row's posted flag, from which
+                            ' RowDataBound hides the date box, not from whether it holds a date.
+                            If CType(grdItem.Rows(i).FindControl("hdnFutureRequest"), HtmlInputHidden).Value <> "true" Then
                                 drn("IsFutureRequest") = "false"
                                 drn("RequestedDate") = ""
                             Else
@@ -152,6 +152,7 @@ Partial Class EMR_IPInvestigation
                     dtNewItemGrid.AcceptChanges()
                     grdItem.DataSource = dtNewItemGrid
                     grdItem.DataBind()
+                    CheckRemarksrequired()
                     ' After the rebind, focus moves to the remarks of the row above the clicked
                     ' one, but only when the clicked index is above 1. Rows before the clicked one
                     ' are always kept, so index - 1 exists.
@@ -336,6 +337,7 @@ Partial Class EMR_IPInvestigation
                     dtNewItemGrid.AcceptChanges()
                     grdItem.DataSource = dtNewItemGrid
                     grdItem.DataBind()
+                    CheckRemarksrequired()
 
                     ' Every row survives this case, so focus stays on the clicked row's own index.
                     ' As above, this only happens when the index is above 1.

@@ -94,10 +94,9 @@ Partial Class EMR_IPInvestigation
                 row("PROCNAME") = CType(grdItem.Rows(SelectedItem).FindControl("txtProcName"), HtmlInputHidden).Value
                 row("LabStatus") = CType(grdItem.Rows(SelectedItem).FindControl("txtLabStatus"), HtmlInputHidden).Value
                 row("FUTUREDATE") = CType(grdItem.Rows(SelectedItem).FindControl("txtfuturedate"), HtmlInputText).Value
-                ' Whether a row is a future request is read from the inline display style of its
-                ' date box. A hidden box means not a future request, and any requested date is
-                ' dropped.
-                If (CType(grdItem.Rows(SelectedItem).FindControl("txtfuturedate"), HtmlInputText).Style("display") = "none") Then
+                ' Whether a row is a future request is read from its posted flag, from which
+                ' RowDataBound hides its date box. A row for now drops any requested date.
+                If CType(grdItem.Rows(SelectedItem).FindControl("hdnFutureRequest"), HtmlInputHidden).Value <> "true" Then
                     row("IsFutureRequest") = "false"
                     row("RequestedDate") = ""
                 Else
@@ -367,6 +366,7 @@ Partial Class EMR_IPInvestigation
                         row("PRslno") = ""
                         row("PROCD_PRIORITY") = "L"
                         row("ItemSlno") = Itmcount + 1
+                        Itmcount += 1
                         row("UserCode") = Session("UserCode").ToString.Trim()
                         row("Plain") = ""
                         row("IVContrast") = ""

@@ -70,7 +70,14 @@ Partial Public Class EMR_IPInvestigation
     '//Description - Class level variables
     '//Revision History: Created on- 10/07/2013
 
-    Private Shared _dtPathology As New DataTable
+    ' The pathology requests applied and waiting for this order's Save, kept in the page's view
+    ' state so that they stay with this order across its postbacks.
+    Private ReadOnly Property _dtPathology As DataTable
+        Get
+            If ViewState("Pathology") Is Nothing Then ViewState("Pathology") = New DataTable("Pathology")
+            Return ViewState("Pathology")
+        End Get
+    End Property
 
 
 #End Region

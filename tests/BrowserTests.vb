@@ -91,8 +91,10 @@ Public Class BrowserTests
     End Sub
 
     <Test>
-    Public Sub J9_J10_IcdAlertsNoCloseAndYesAddsTheItemOrTheTemplate()
+    Public Sub J9_J10_IcdAlertsNoCloseAndYesAddsTheItemOrTheTemplate_AndEachAddAsksAgain()
         TestDb.Execute("UPDATE doctor_settings SET show_proc_via_icd = true")
+        TestDb.Execute("UPDATE procedure_master SET repeat_duration = 7 WHERE pd_code = 'I001'")
+        TestDb.AddBill("I001", Nothing, 3)
         TestDb.AddConsultation()
         Open()
         Add("TP01")
@@ -104,9 +106,16 @@ Public Class BrowserTests
         Assert.That(Js("return $('#pICDMapAlertMessage').is(':visible');"), [Is].True)
         _driver.FindElement(By.Id("btnICDMapAlertNo")).Click()
         Assert.That(Js("return $('#divICDMapAlert').is(':visible');"), [Is].False)
+        ' Yes to the ICD alert, then No to the repeat interval: nothing is added, and the next add asks again
         Add("I001")
         Click("#btnICDMapAlertYes")
-        Assert.That(OrderCodes(), [Is].EqualTo("L001,L002,R001,I001"))
+        Assert.That(Js("return $('#dialogDurationconfirm').dialog('isOpen');"), [Is].True)
+        _driver.FindElement(By.CssSelector(DialogButton("dialogDurationconfirm", "No"))).Click()
+        Assert.That(OrderCodes(), [Is].EqualTo("L001,L002,R001"))
+        Add("T001")
+        Assert.That(Js("return $('#pICDMapAlertMessage').is(':visible');"), [Is].True)
+        Click("#btnICDMapAlertYes")
+        Assert.That(OrderCodes(), [Is].EqualTo("L001,L002,R001,T001"))
         Assert.That(Js("return errors.join();"), [Is].Empty)
     End Sub
 

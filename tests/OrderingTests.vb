@@ -127,6 +127,9 @@ Public Class OrderingTests
         Assert.That(page.Fields("grdItem$ctl05$hdnActualRate"), [Is].EqualTo("300.00"))
         Assert.That(page.Fields("grdItem$ctl04$hdnActualRate"), [Is].EqualTo("70.00"))
         Assert.That(page.Fields("hidIndex"), [Is].EqualTo("0"))
+        ' each item takes the next serial, and the rows read back at the resume stay requests for now
+        Assert.That(page.Fields.Where(Function(f) f.Key.EndsWith("$txtItemSlno")).Select(Function(f) f.Value), [Is].EqualTo({"1", "2", "3", "4"}))
+        Assert.That(page.RowValue("grdItem", "L001", "hdnFutureRequest"), [Is].EqualTo("false"))
 
         ' with ICD mapping on, one unmapped item asks about the whole template
         TestDb.Execute("UPDATE doctor_settings SET show_proc_via_icd = true")
@@ -148,15 +151,22 @@ Public Class OrderingTests
         Dim l001 As Long
         Dim page = OpenSavedOrder(l001)
         page.Add("T001")
-        Click(page, "T001", "btnRemove")
-        Assert.That(page.Codes("grdItem"), [Is].EqualTo({"L001", "L003"}))
+        page.Add("L002")
+        Click(page, "L003", "btnfuturereq")
+        Click(page, "L002", "btnRemove")
+        Assert.That(page.Codes("grdItem"), [Is].EqualTo({"L001", "L003", "T001"}))
+        ' the other rows keep their state (for now, or future with the date) and T001 its required remarks
+        Assert.That(page.RowValue("grdItem", "L001", "hdnFutureRequest"), [Is].EqualTo("false"))
+        Assert.That(page.RowValue("grdItem", "L003", "txtfuturedate"), [Is].EqualTo(Tomorrow))
         Click(page, "L003", "btnRemove")
-        Assert.That(page.Codes("grdItem"), [Is].EqualTo({"L001"}))
-        Assert.That(page.Text("lblUnbilledAmt"), [Is].EqualTo("120.00"))
+        Assert.That(page.Codes("grdItem"), [Is].EqualTo({"L001", "T001"}))
+        Assert.That(page.Text("lblUnbilledAmt"), [Is].EqualTo("220.00"))
+        page.PostBack("btSave")
+        Assert.That(page.Html, Does.Contain("ShowError('Warning','Remarks Required.');"))
         ' billed since the screen opened: it stays, locked as billed
         TestDb.AddBill("L001", l001, 0)
         Click(page, "L001", "btnRemove")
-        Assert.That(page.Codes("grdItem"), [Is].EqualTo({"L001"}))
+        Assert.That(page.Codes("grdItem"), [Is].EqualTo({"L001", "T001"}))
         Assert.That(page.RowValue("grdItem", "L001", "txtBilledStatus"), [Is].EqualTo("Y"))
         Assert.That(page.Text("lblBilledAmt"), [Is].EqualTo("120.00"))
         Assert.That(TestDb.Scalar("SELECT count(*) FROM ip_invgst_request WHERE removed = 'Y'"), [Is].EqualTo(0))
@@ -244,6 +254,16 @@ Public Class OrderingTests
         Click(page, "L005", "btnPathRequest")
         Assert.That(page.Fields("txtSpecimen"), [Is].EqualTo("Liver core"))
         Assert.That(page.Fields("rbtnlrequesttype"), [Is].EqualTo("B"))
+
+        ' the entry stays with this order: another user's order of the same item gets a blank form and saves no request
+        Dim other As New PageClient("U2")
+        other.Open()
+        other.Add("L005")
+        Click(other, "L005", "btnPathRequest")
+        Assert.That(other.Fields("txtSpecimen"), [Is].Empty)
+        other.PostBack("btSave")
+        Assert.That(other.Html, Does.Contain("ShowSuccess();"))
+        Assert.That(TestDb.Scalar("SELECT count(*) FROM ip_pathology_request"), [Is].EqualTo(0))
     End Sub
 
     <Test>
