@@ -396,6 +396,7 @@ Partial Class EMR_IPInvestigation
                         ' grid and are read back into dtDirItem on the next postback.
                         grdItem.DataSource = dtDirItem
                         grdItem.DataBind()
+                        CheckRemarksrequired()
                         If (hidValidationMessage.Value <> "") Then
                             Fn.RunScript(Me, "ShowError('Warning','" & HttpUtility.JavaScriptStringEncode(hidValidationMessage.Value.ToString) & " already requested and  not billed yet. ');", True)
                         End If

@@ -116,6 +116,7 @@ Public Class OrderingTests
         TestDb.AddRequest(opnKey, "L002", 70, billed:=True)
         Dim page As New PageClient()
         page.Open()
+        page.Add("T001")
         page.Fields("rbtnlType") = "7"
         page.PostBack("rbtnlType$5")
         page.Add("TP01")
@@ -123,13 +124,16 @@ Public Class OrderingTests
         Assert.That(page.Html, Does.Contain("$('#dialogconfirm').dialog('open');"))
         Assert.That(page.Fields("hidIndex"), [Is].EqualTo("1"))
         Confirm(page, "hidResultEntry", "hidInserttemplate")
-        Assert.That(page.Codes("grdItem"), [Is].EqualTo({"L001", "L002", "L002", "R001"}))
-        Assert.That(page.Fields("grdItem$ctl05$hdnActualRate"), [Is].EqualTo("300.00"))
-        Assert.That(page.Fields("grdItem$ctl04$hdnActualRate"), [Is].EqualTo("70.00"))
+        Assert.That(page.Codes("grdItem"), [Is].EqualTo({"L001", "L002", "T001", "L002", "R001"}))
+        Assert.That(page.Fields("grdItem$ctl06$hdnActualRate"), [Is].EqualTo("300.00"))
+        Assert.That(page.Fields("grdItem$ctl05$hdnActualRate"), [Is].EqualTo("70.00"))
         Assert.That(page.Fields("hidIndex"), [Is].EqualTo("0"))
         ' each item takes the next serial, and the rows read back at the resume stay requests for now
-        Assert.That(page.Fields.Where(Function(f) f.Key.EndsWith("$txtItemSlno")).Select(Function(f) f.Value), [Is].EqualTo({"1", "2", "3", "4"}))
+        Assert.That(page.Fields.Where(Function(f) f.Key.EndsWith("$txtItemSlno")).Select(Function(f) f.Value), [Is].EqualTo({"1", "2", "3", "4", "5"}))
         Assert.That(page.RowValue("grdItem", "L001", "hdnFutureRequest"), [Is].EqualTo("false"))
+        ' T001's required remarks stay marked after the template's rebinds: Save is refused
+        page.PostBack("btSave")
+        Assert.That(page.Html, Does.Contain("ShowError('Warning','Remarks Required.');"))
 
         ' with ICD mapping on, one unmapped item asks about the whole template
         TestDb.Execute("UPDATE doctor_settings SET show_proc_via_icd = true")
