@@ -153,9 +153,9 @@ Partial Public Class EMR_IPInvestigation
                     If _dtPathology.Select("Pdcode='" & ipInv.ProcedureCode & "' and ItemSlno='" & ipInv.Serialno & "' ").Count > 0 Then
                         Dim row() As DataRow = _dtPathology.Select("Pdcode='" & ipInv.ProcedureCode & "' and ItemSlno='" & ipInv.Serialno & "' ")
                         If row.Count > 0 Then
-                            objPath = New PathologyDTO
                             Dim ProcPat As DataRow
                             For Each ProcPat In row
+                                objPath = New PathologyDTO
                                 objPath.ProcedureCode = ProcPat("Pdcode")
                                 objPath.RequestType = ProcPat("ReqType")
                                 objPath.Specimen = ProcPat("Specimen")

@@ -30,9 +30,10 @@ Partial Public Class EMR_IPInvestigation
             Call SaveInvestigation()
             RunScript("setDatePicker();", False)
         Catch ex As Exception
-            ' Errors are only logged, so the user gets no server message when saving fails.
+            ' Errors are logged and the user is told that saving failed.
             Dim strMessage As String = "Method : " & System.Reflection.MethodBase.GetCurrentMethod().Name & " , Exception: " & ex.Message & " Exception Path : " & HttpContext.Current.Request.RawUrl
             _genfun.AddToLogFile(strMessage, ex, "", "")
+            RunScript("ShowError('Error','Failed to Save Investigation');", False)
         End Try
 
     End Sub

@@ -493,9 +493,9 @@ Partial Class EMR_IPInvestigation
                     Next
                     RunScript("setDatePicker();", False)
                 Case "RADCHECKLIST"
-                    ' The item text is placed inside a quoted script string. An apostrophe in the
-                    ' description would break that script.
-                    RunScript("$('#divOverlayAdvice').show();$('.lblCheclistHead').text('Checklist for " & CType(grdItem.Rows(row.RowIndex).FindControl("divItem"), HtmlGenericControl).InnerText.Trim & "')", False)
+                    ' The item text is placed inside a quoted script string, so it is encoded for
+                    ' that string.
+                    RunScript("$('#divOverlayAdvice').show();$('.lblCheclistHead').text('Checklist for " & HttpUtility.JavaScriptStringEncode(CType(grdItem.Rows(row.RowIndex).FindControl("divItem"), HtmlGenericControl).InnerText.Trim) & "')", False)
                     ' The rendered client id of the row's checklist (Mono puts the row's naming id in it).
                     RunScript("$('#" & grdItem.Rows(row.RowIndex).FindControl("divRadChecklist").ClientID & "').show();", False)
                     RunScript("Adjustpathology();", False)
@@ -509,9 +509,10 @@ Partial Class EMR_IPInvestigation
             CheckCreditLimit()
             RunScript(" $('#divDictIndicator').hide();", False)
         Catch ex As Exception
-            ' Exceptions are logged and not rethrown. The page renders whatever state had been
-            ' reached, which may include zeroed totals without a rebound grid.
+            ' Exceptions are logged and not rethrown, and the user is told. The page renders
+            ' whatever state had been reached, which may include zeroed totals without a rebound grid.
             gen.AddToLogFile("Method : " & System.Reflection.MethodBase.GetCurrentMethod().Name & " , Exception: " & ex.Message & " Exception Path : " & System.Web.HttpContext.Current.Request.RawUrl, ex, "", "")
+            RunScript("ShowError('Error','Failed to Update Investigation');", False)
         End Try
     End Sub
 

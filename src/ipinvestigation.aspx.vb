@@ -86,8 +86,8 @@ Partial Public Class EMR_IPInvestigation
 
     ''' <summary>
     ''' The hospital decimal count is read on every request. Doctor settings, the investigation list
-    ''' and the layout are set up only on the first load. Any exception is logged and swallowed, so
-    ''' the user sees no error.
+    ''' and the layout are set up only on the first load. Any exception is logged and shown as an
+    ''' error, and the rest of the set-up is skipped.
     ''' </summary>
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         '         Description:   Calls the function InitializeTable(), loads the investigations and applies the settings at the time of page load
@@ -235,8 +235,9 @@ Partial Public Class EMR_IPInvestigation
         Catch ex As Exception
 
             ' The log entry records the method name, the message and the raw URL; the exception is
-            ' not rethrown.
+            ' not rethrown, and the user is told.
             _setBL.AddToLogFile("Method : " & System.Reflection.MethodBase.GetCurrentMethod().Name & " , Exception: " & ex.Message & " Exception Path : " & System.Web.HttpContext.Current.Request.RawUrl, ex, "", "")
+            RunScript("ShowError('Error','Failed to Load Investigation');", False)
 
         End Try
     End Sub

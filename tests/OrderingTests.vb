@@ -219,11 +219,13 @@ Public Class OrderingTests
 
     <Test>
     Public Sub J14_TheRowsChecklistOpensAndItsAnswersStayWithTheRow()
+        TestDb.Execute("UPDATE procedure_master SET pd_desc = 'CT Abdomen (Patient''s Contrast)' WHERE pd_code = 'R002'")
         Dim page As New PageClient()
         page.Open()
         page.Add("R002")
         page.Add("L001")
         Click(page, "R002", "btnRadChecklist")
+        Assert.That(page.Html, Does.Contain("$('.lblCheclistHead').text('Checklist for CT Abdomen (Patient\u0027s Contrast)')"))
         Dim shown = Regex.Match(page.Html, "\$\('#(grdItem_\w+)'\)\.show\(\);")
         Assert.That(page.RowHtml("grdItem", "R002"), Does.Contain("<div id=""" & shown.Groups(1).Value & """"))
         Assert.That(shown.Groups(1).Value, Does.Contain("divRadChecklist"))

@@ -76,6 +76,14 @@ Public Class SaveTests
         page.PostBack("btSave")
         Assert.That(page.Html, Does.Contain("ShowError('Warning','Invalid Future Date')"))
         page.Fields(page.RowField("grdItem", "T001", "txtfuturedate")) = ""
+        ' a discharge check that fails is shown as a failed save
+        TestDb.Execute("ALTER TABLE ip_admission RENAME COLUMN discharge_date TO discharged")
+        Try
+            page.PostBack("btSave")
+        Finally
+            TestDb.Execute("ALTER TABLE ip_admission RENAME COLUMN discharged TO discharge_date")
+        End Try
+        Assert.That(page.Html, Does.Contain("ShowError('Error','Failed to Save Investigation');"))
         TestDb.Execute("UPDATE ip_admission SET discharge_date = LOCALTIMESTAMP WHERE ip_no = 'IP1'")
         page.PostBack("btSave")
         Assert.That(page.Html, Does.Contain("ShowError('Warning','Patient Already Discharged');"))

@@ -226,7 +226,7 @@ Partial Public Class emr_ipinvestigation_aspx
         ctrl = CType(sender, System.Web.UI.DataBoundLiteralControl)
         Dim Container As System.Web.UI.IDataItemContainer
         Container = CType(ctrl.BindingContainer, System.Web.UI.IDataItemContainer)
-        ctrl.SetDataBoundString(0, System.Convert.ToString(Container.DataItem("Remarks"), System.Globalization.CultureInfo.CurrentCulture))
+        ctrl.SetDataBoundString(0, System.Web.HttpUtility.HtmlEncode(System.Convert.ToString(Container.DataItem("Remarks"), System.Globalization.CultureInfo.CurrentCulture)))
     End Sub
 
     <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()> _

@@ -509,7 +509,7 @@ Partial Public Class emr_ipinvestigation_aspx
         __ctrl35 = Me.__BuildControlhdnDecimalVal
         parser.AddParsedSubObject(__ctrl35)
         
-        parser.AddParsedSubObject(New System.Web.UI.LiteralControl(vbCrLf & "                    </button>" & vbCrLf & "                "))
+        parser.AddParsedSubObject(New System.Web.UI.LiteralControl(vbCrLf & "                    </div>" & vbCrLf & "                "))
         
     End Sub
     

@@ -117,7 +117,7 @@ Partial Public Class emr_ipinvestigation_aspx
     Public Sub __DataBind__control156(ByVal sender As Object, ByVal e As System.EventArgs)
         Dim target As DataBoundLiteralControl = CType(sender, DataBoundLiteralControl)
         Dim container As IDataItemContainer = CType(target.BindingContainer, IDataItemContainer)
-        target.SetDataBoundString(0, System.Convert.ToString(container.DataItem("Mannitol"), System.Globalization.CultureInfo.CurrentCulture))
+        target.SetDataBoundString(0, System.Web.HttpUtility.HtmlEncode(System.Convert.ToString(container.DataItem("Mannitol"), System.Globalization.CultureInfo.CurrentCulture)))
     End Sub
 
     <DebuggerNonUserCode()>
