@@ -196,7 +196,7 @@ Partial Public Class EMR_IPInvestigation
                     radcheck.RCOrder = ipInv.Serialno
                     ipInv.RadChecklist.Add(radcheck)
                 ElseIf DirectCast(grdItem.Rows(ct).FindControl("hdnChecklistmandat"), HtmlInputHidden).Value = "Y" Then
-                    RunScript("ShowError('Warning','Please enter Radiology checklist for " & DirectCast(grdItem.Rows(ct).FindControl("divItem"), HtmlGenericControl).InnerText.Trim.Replace("'", "") & "')", True)
+                    RunScript("ShowError('Warning','Please enter Radiology checklist for " & HttpUtility.JavaScriptStringEncode(HttpUtility.HtmlEncode(DirectCast(grdItem.Rows(ct).FindControl("divItem"), HtmlGenericControl).InnerText.Trim.Replace("'", ""))) & "')", True)
                     DirectCast(grdItem.Rows(ct).FindControl("txtRemarks"), HtmlTextArea).Focus()
                     Return False
                 End If
