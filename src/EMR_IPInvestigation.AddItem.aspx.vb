@@ -27,7 +27,7 @@ Partial Class EMR_IPInvestigation
             Dim gf As New GenFunction
             Dim dtCheckIfBilled As DataTable
             Dim investigationDll As New IPInvestigationBLL
-            Dim ToShowResultentey As Boolean = False
+            Dim duplicateCounted As Boolean = False
             Dim FutureDateCheck As Boolean = True
             Dim clicknum As Integer = 0
             Select Case e.CommandName
@@ -46,7 +46,6 @@ Partial Class EMR_IPInvestigation
                     End If
                     Dim ShowProcViaICD As Boolean = False
                     Dim settingsDll As New SettingsBLL
-                    Dim investigationDllIP As New IPInvestigationBLL
                     ShowProcViaICD = settingsDll.GetDoctorSettings(Request("docode")).ShowProcViaICD
                     ' hdnICDProMapBool is True once the user has accepted an unmapped procedure.
                     ' It is reset to False only after a successful add, so the next add is checked
@@ -57,37 +56,33 @@ Partial Class EMR_IPInvestigation
                         Dim ipConsultationDto As New IPConsultDto
                         Dim ipConsultationDll As New IPConsultBLL
                         Dim ipDiagnosisDll As New IpDiagnosisBLL
-                        Dim investigationTypeDto As New InvestigationDto.InvestigationType
+                        Dim investigationType As InvestigationDto.InvestigationType
                         Dim icdCodeList As New List(Of String)
-                        Dim investigationsDll As New IPInvestigationBLL
                         Dim schcode As String = ""
                         Dim insSlno As Boolean = False
                         Dim dtAdmitDetail As New DataTable
                         Dim RouteCode As String = ""
-                        Dim docsethers As New DoctorSettingsDto
-                        Dim settingDll As New SettingsBLL
-                        investigationTypeDto = rbtnlType.SelectedValue
+                        Dim doctorSettings As DoctorSettingsDto
+                        investigationType = rbtnlType.SelectedValue
                         dtAdmitDetail = ipConsultationDll.Get_IPAdmissDetails(Request("IpNo"))
                         ' Scheme, route and insurance flag come from the first admission row. When
                         ' there is no row, they stay empty or False.
                         If dtAdmitDetail IsNot Nothing AndAlso dtAdmitDetail.Rows.Count > 0 Then
-                            Dim journalDr As DataRow
-                            journalDr = dtAdmitDetail.Rows(0)
-                            If Not IsDBNull(journalDr("INS_SLNO")) Then
+                            Dim admitRow As DataRow
+                            admitRow = dtAdmitDetail.Rows(0)
+                            If Not IsDBNull(admitRow("INS_SLNO")) Then
                                 insSlno = True
                             Else
                                 insSlno = False
                             End If
-                            If Not IsDBNull(journalDr("SC_CODE")) Then
-                                schcode = journalDr("SC_CODE")
+                            If Not IsDBNull(admitRow("SC_CODE")) Then
+                                schcode = admitRow("SC_CODE")
                             End If
-                            If Not IsDBNull(journalDr("RC_CODE")) Then
-                                RouteCode = journalDr("RC_CODE")
+                            If Not IsDBNull(admitRow("RC_CODE")) Then
+                                RouteCode = admitRow("RC_CODE")
                             End If
                         End If
-                        docsethers = settingDll.GetDoctorSettings(Request("DoCode"))
-                        Dim chkSchemeOnly As Boolean
-                        chkSchemeOnly = Me.chkSchemeOnly.Checked
+                        doctorSettings = settingsDll.GetDoctorSettings(Request("DoCode"))
                         ipConsultationDto = ipConsultationDll.GetIPConsultation(Request("IpNo"), Request("Pt_no"), Request("DoCode"))
                         dtDiagnosis = ipDiagnosisDll.LoadDiagnosis(Request("Pt_no"), ipConsultationDto.OpnKey, Nothing, Request("DoCode"), Request("IpNo"))
                         ' With no diagnoses recorded, dtProcedure stays empty and the ICD mapping
@@ -98,11 +93,11 @@ Partial Class EMR_IPInvestigation
                             Next
                             ' The fourth argument is True only when Display All is unchecked.
                             If Me.chkDispAll.Checked = False Then
-                                dtProcedure = investigationsDll.GetItemsByICDMapping(icdCodeList, investigationTypeDto, Request("DoCode"), True, schcode, RouteCode, insSlno,
-                                                                                 Me.txtSearch.Value, Session("HoCode").ToString.Trim, IIf(docsethers.AnyWhereSearch = False, "S", ""), "I")
+                                dtProcedure = investigationDll.GetItemsByICDMapping(icdCodeList, investigationType, Request("DoCode"), True, schcode, RouteCode, insSlno,
+                                                                                 Me.txtSearch.Value, Session("HoCode").ToString.Trim, IIf(doctorSettings.AnyWhereSearch = False, "S", ""), "I")
                             Else
-                                dtProcedure = investigationsDll.GetItemsByICDMapping(icdCodeList, investigationTypeDto, Request("DoCode"), False, schcode, RouteCode, insSlno,
-                                                                                Me.txtSearch.Value, Session("HoCode").ToString.Trim, IIf(docsethers.AnyWhereSearch = False, "S", ""), "I")
+                                dtProcedure = investigationDll.GetItemsByICDMapping(icdCodeList, investigationType, Request("DoCode"), False, schcode, RouteCode, insSlno,
+                                                                                Me.txtSearch.Value, Session("HoCode").ToString.Trim, IIf(doctorSettings.AnyWhereSearch = False, "S", ""), "I")
                             End If
                         End If
                         ' An empty mapping result also skips the prompt. Only a non-empty list
@@ -206,7 +201,7 @@ Partial Class EMR_IPInvestigation
                                     ' This branch is reached only when the user has already
                                     ' confirmed the unbilled duplicate.
                                     If hidUnbilledEntry.Value = "1" Then
-                                        ToShowResultentey = True
+                                        duplicateCounted = True
                                         clicknum = clicknum + 1
 
                                     End If
@@ -225,14 +220,14 @@ Partial Class EMR_IPInvestigation
                                 RunScript("ShowError('Warning','Procedure " + HttpUtility.JavaScriptStringEncode(HttpUtility.HtmlEncode(arr(1).ToString)) + " already requested  two times not billed yet. ');")
                                 Exit Sub
                             Else
-                                ToShowResultentey = True
+                                duplicateCounted = True
                                 clicknum = clicknum + 1
 
                             End If
 
                         End If
                         '****If the Item is already consumed then Check whether is is billed or not
-                        If ToShowResultentey = False Then
+                        If duplicateCounted = False Then
                             ' The result check runs only when no duplicate has been counted yet,
                             ' and only for billed rows of the same code with no future date.
                             If CType(grdItem.Rows(rowIndex).FindControl("txtBilledStatus"), HtmlInputHidden).Value = "Y" Then
@@ -261,7 +256,7 @@ Partial Class EMR_IPInvestigation
                                                 RunScript("ShowError('Warning','Procedure " + HttpUtility.JavaScriptStringEncode(HttpUtility.HtmlEncode(arr(1).ToString)) + " already requested  two times not billed yet. ');")
                                                 Exit Sub
                                             Else
-                                                ToShowResultentey = True
+                                                duplicateCounted = True
                                                 clicknum = clicknum + 1
 
                                             End If
@@ -318,7 +313,7 @@ Partial Class EMR_IPInvestigation
                                 RunScript("ShowError('Warning','Procedure " + HttpUtility.JavaScriptStringEncode(HttpUtility.HtmlEncode(arr(1).ToString)) + " already requested  two times not billed yet. ');")
                                 Exit Sub
                             Else
-                                ToShowResultentey = True
+                                duplicateCounted = True
                                 clicknum = clicknum + 1
 
                             End If
@@ -336,7 +331,6 @@ Partial Class EMR_IPInvestigation
                         dr1("ApprovalRequired") = CType(grdItem.Rows(rowIndex).FindControl("txtApprovalRequired"), HtmlInputHidden).Value
                         dr1("OutletCode") = CType(grdItem.Rows(rowIndex).FindControl("txtOutletCode"), HtmlInputHidden).Value
 
-                        dr1("CPT") = grdItem.Rows(rowIndex).Cells(5).Text
                         dr1("ReqDate") = CType(grdItem.Rows(rowIndex).FindControl("divDate"), HtmlGenericControl).InnerText
 
                         dr1("CPT") = CType(grdItem.Rows(rowIndex).FindControl("hidCPT"), HtmlInputHidden).Value
@@ -366,12 +360,12 @@ Partial Class EMR_IPInvestigation
                                 dr1("RequestedDate") = ""
                             End If
                         End If
-                        ' Once ToShowResultentey is set it stays True for the rest of the loop, so
+                        ' Once duplicateCounted is set it stays True for the rest of the loop, so
                         ' every later row overwrites FutureDateCheck. The last row visited after
                         ' the first duplicate decides whether the new row is future-dated.
-                        If dr1("IsFutureRequest") = "true" And ToShowResultentey = True Then
+                        If dr1("IsFutureRequest") = "true" And duplicateCounted = True Then
                             FutureDateCheck = True
-                        ElseIf ToShowResultentey = True Then
+                        ElseIf duplicateCounted = True Then
                             FutureDateCheck = False
                         End If
                         dr1("PRslno") = CType(grdItem.Rows(rowIndex).FindControl("hdnPrSlno"), HtmlInputHidden).Value

@@ -34,7 +34,7 @@ Partial Public Class EMR_IPInvestigation
         Dim strRoomCode As String
         Dim strBedCode As String
         Dim IpInsuranceCover As Boolean
-        Dim hdnItemCode As String
+        Dim strItemCodes As String
         Dim blnIsSchemeFilter As Boolean
         Dim strShowDesc As String
         Dim blnLoadDeptWisePrcdAndMedc As Boolean
@@ -52,7 +52,7 @@ Partial Public Class EMR_IPInvestigation
             strRoomCode = String.Empty
             strBedCode = String.Empty
             dtMasterItems = New DataTable
-            hdnItemCode = String.Empty
+            strItemCodes = String.Empty
             IpInsuranceCover = False
             strShowDesc = "N"
             blnLoadDeptWisePrcdAndMedc = False
@@ -123,8 +123,7 @@ Partial Public Class EMR_IPInvestigation
             strSearchString = ""
 
             Dim objSettingsDto As New DoctorSettingsDto
-            Dim objDoctorSettingBLL As New SettingsBLL
-            objSettingsDto = objDoctorSettingBLL.GetDoctorSettings(Request("DoCode"))
+            objSettingsDto = objSettingBll.GetDoctorSettings(Request("DoCode"))
             If chkDispAll.Checked = False Then
                 ' Without "display all" the third argument is True. The last argument is True only
                 ' when display-all is ticked and the doctor's department-wise setting is on. "S"
@@ -208,19 +207,19 @@ Partial Public Class EMR_IPInvestigation
             For k As Integer = 0 To grdItem.Rows.Count - 1
                 ' A comma goes only between entries. With an empty grdItem no filter is built and
                 ' the whole table is used.
-                If hdnItemCode <> "" Then
-                    hdnItemCode += ","
+                If strItemCodes <> "" Then
+                    strItemCodes += ","
                 End If
-                hdnItemCode += "'" & DirectCast(grdItem.Rows(k).FindControl("txtPdCode"), HtmlInputHidden).Value & "'"
+                strItemCodes += "'" & DirectCast(grdItem.Rows(k).FindControl("txtPdCode"), HtmlInputHidden).Value & "'"
 
 
             Next
 
-            If hdnItemCode <> "" Then
-                hdnItemCode = "[PdCode] not in (" & hdnItemCode & ")"
+            If strItemCodes <> "" Then
+                strItemCodes = "[PdCode] not in (" & strItemCodes & ")"
                 ' The filter reads like "[PdCode] not in ('A','B')", so items already in grdItem
                 ' drop out of the table's view, which the grid binds below.
-                dtMasterItems.DefaultView.RowFilter = hdnItemCode
+                dtMasterItems.DefaultView.RowFilter = strItemCodes
             Else
                 grdItemSelection.DataSource = dtMasterItems
             End If
@@ -238,8 +237,8 @@ Partial Public Class EMR_IPInvestigation
             If blnShowICDBasedProcNMed Then
                 Dim dtDiagnosisDB As New DataTable
                 Dim objIPDiagnosisBLL As New IpDiagnosisBLL
-                Dim dtDiagnosisDBDtls As New DataTable
-                Dim dtICDList As New List(Of String)
+                Dim dtIcdMappedItems As New DataTable
+                Dim icdCodeList As New List(Of String)
                 objIpconsultDto = objIpconsultBLL.GetIPConsultation(Request("IpNo"), Request("Pt_no"), Request("DoCode"))
 
                 ' Both dates are compared as dd/MM/yyyy text, so only the calendar day counts.
@@ -247,27 +246,27 @@ Partial Public Class EMR_IPInvestigation
                 If objIpconsultDto.VisitDate.ToString("dd/MM/yyyy") = DateTime.Now.ToString("dd/MM/yyyy") Then
                     dtDiagnosisDB = objIPDiagnosisBLL.LoadDiagnosis(Request("Pt_no"), objIpconsultDto.OpnKey, Nothing, Request("DoCode"), Request("IpNo"), "")
                     If dtDiagnosisDB.Rows.Count > 0 Then
-                        For Each drDoctor As DataRow In dtDiagnosisDB.Rows
-                            dtICDList.Add(drDoctor.Item("ICD_CODE"))
+                        For Each drDiagnosis As DataRow In dtDiagnosisDB.Rows
+                            icdCodeList.Add(drDiagnosis.Item("ICD_CODE"))
                         Next
 
                         If chkDispAll.Checked = False Then
                             ' The ICD lookup takes the same filters as the main item query, so
                             ' suggestions follow the same scope.
-                            dtDiagnosisDBDtls = objLoadDataBLL.GetItemsByICDMapping(dtICDList, InvType, Request("DoCode"), True, strSchemeCode, strRoomCode, IpInsuranceCover, txtSearch.Value, Session("HoCode").ToString().Trim(), IIf(objSettingsDto.AnyWhereSearch = False, "S", ""), "I", hdnShowDesc.Value)
+                            dtIcdMappedItems = objLoadDataBLL.GetItemsByICDMapping(icdCodeList, InvType, Request("DoCode"), True, strSchemeCode, strRoomCode, IpInsuranceCover, txtSearch.Value, Session("HoCode").ToString().Trim(), IIf(objSettingsDto.AnyWhereSearch = False, "S", ""), "I", hdnShowDesc.Value)
                         Else
-                            dtDiagnosisDBDtls = objLoadDataBLL.GetItemsByICDMapping(dtICDList, InvType, Request("DoCode"), False, strSchemeCode, strRoomCode, IpInsuranceCover, txtSearch.Value, Session("HoCode").ToString().Trim(), IIf(objSettingsDto.AnyWhereSearch = False, "S", ""), "I", hdnShowDesc.Value)
+                            dtIcdMappedItems = objLoadDataBLL.GetItemsByICDMapping(icdCodeList, InvType, Request("DoCode"), False, strSchemeCode, strRoomCode, IpInsuranceCover, txtSearch.Value, Session("HoCode").ToString().Trim(), IIf(objSettingsDto.AnyWhereSearch = False, "S", ""), "I", hdnShowDesc.Value)
                         End If
 
                         ' Select() passes over the rows that the scheme filter deleted.
-                        For Each drDoctor As DataRow In dtMasterItems.Select()
+                        For Each drItem As DataRow In dtMasterItems.Select()
 
                             ' A row is a suggestion only when its PDCode is among the items mapped
                             ' to today's ICD codes.
-                            If Not IsNothing(dtDiagnosisDBDtls.Select("PDCODE=" & "'" & drDoctor.Item("PDCode") & "'", "")) AndAlso dtDiagnosisDBDtls.Select("PDCODE=" & "'" & drDoctor.Item("PDCode") & "'", "").Count > 0 Then
-                                drDoctor.Item("ICDSuggsn") = "Y"
+                            If Not IsNothing(dtIcdMappedItems.Select("PDCODE=" & "'" & drItem.Item("PDCode") & "'", "")) AndAlso dtIcdMappedItems.Select("PDCODE=" & "'" & drItem.Item("PDCode") & "'", "").Count > 0 Then
+                                drItem.Item("ICDSuggsn") = "Y"
                             Else
-                                drDoctor.Item("ICDSuggsn") = "N"
+                                drItem.Item("ICDSuggsn") = "N"
                             End If
                         Next
 
@@ -299,7 +298,6 @@ Partial Public Class EMR_IPInvestigation
             LoadItems = True
 
         Catch ex As Exception
-            _genfun = New GenFunction
             _genfun.AddToLogFile("Method : " & System.Reflection.MethodBase.GetCurrentMethod().Name _
                                                     & " , Exception: " & ex.Message & " Exception Path : " & HttpContext.Current.Request.RawUrl, ex, "", "")
             ' On failure the error is logged and shown on the page, and False is returned. The

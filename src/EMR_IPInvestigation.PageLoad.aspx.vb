@@ -95,17 +95,16 @@ Partial Public Class EMR_IPInvestigation
 
         '-------------------Rev Begin---Rev 1---July 22,13---------------------------
 
-        Dim _setBL As New GenFunction
         Dim _commonFunctions As New GenFunction
         Dim _setBLLobj As New SettingsBLL
-        Dim _setDtoObj As New Cylaza.Mediware.CAS.Core.HospitalSettingsDto
+        Dim _hospitalSettings As Cylaza.Mediware.CAS.Core.HospitalSettingsDto
 
         Try
-            _setDtoObj = _setBLLobj.GetHospitalSettings()
+            _hospitalSettings = _setBLLobj.GetHospitalSettings()
             ' A non-numeric HospitalDecimal throws here, and the catch then skips everything
             ' below, including the client scripts and SetPager, so the page renders only partly
             ' set up.
-            _decimalCount = Convert.ToDecimal(_setDtoObj.HospitalDecimal)
+            _decimalCount = Convert.ToDecimal(_hospitalSettings.HospitalDecimal)
             hdnDecimalVal.Value = _decimalCount
 
             ' Settings are read and applied only on the first request; the checkbox and hidden
@@ -139,22 +138,18 @@ Partial Public Class EMR_IPInvestigation
 
                 Call LoadItems(rbtnlType.SelectedValue)
                 '-------------------Rev Begin---Rev 1---Aug 27,13---------------------------
-                Dim _setBLLdto As New Cylaza.Mediware.CAS.Core.DoctorSettingsDto
+                Dim _doctorSettings As Cylaza.Mediware.CAS.Core.DoctorSettingsDto
 
                 ' Request keys are looked up without regard to case, so DoCode here reads the same
                 ' value as docode in the other settings calls.
-                _setBLLdto = _setBLLobj.GetDoctorSettings(Request("DoCode"))
+                _doctorSettings = _setBLLobj.GetDoctorSettings(Request("DoCode"))
                 ' Doctor settings are read only on the first load, so this flag is kept in view
                 ' state for postbacks that need it.
-                ViewState("DiagnosisMust") = _setBLLdto.DoctorDiagMandatory
+                ViewState("DiagnosisMust") = _doctorSettings.DoctorDiagMandatory
 
                 LoadInvestigations()
 
-                Dim boolHideprescriptionColumns As Boolean = False
-                If _setBLLdto.HidePrescriptionColumns Then
-                    boolHideprescriptionColumns = True
-                End If
-                If boolHideprescriptionColumns = True Then
+                If _doctorSettings.HidePrescriptionColumns Then
                     divInvestigationLegend.Visible = False
                     rbtnlType.CssClass = "InvestFilter"
                     chkDispAll.Attributes.Add("style", "display:none")
@@ -169,10 +164,9 @@ Partial Public Class EMR_IPInvestigation
                 hdnICDProMapBool.Value = False
 
                 '-------------------Rev Begin---Rev 34---June 13 2017--------------------------
-                Dim _setBLLobj4 As New SettingsBLL()
                 ' The ICD mapping flag is passed to client script as the string "Y" or "N", not as
                 ' a Boolean.
-                If _setBLLobj4.GetDoctorSettings(Request("docode")).ShowProcViaICD Then
+                If _setBLLobj.GetDoctorSettings(Request("docode")).ShowProcViaICD Then
                     hdnSetICDMapping.Value = "Y"
                     divLegendICDMap.Visible = True
                 Else
@@ -180,7 +174,7 @@ Partial Public Class EMR_IPInvestigation
                     hdnSetICDMapping.Value = "N"
                 End If
                 'Rev Bgin--Rev 52.0-- Sep 21 2017--
-                If _setBLLobj4.GetDoctorSettings(Request("docode")).EnableProcRateEditing Then
+                If _setBLLobj.GetDoctorSettings(Request("docode")).EnableProcRateEditing Then
                     hdnShowHideRateField.Value = "Y"
                     ' Both branches call ShowHideGridItemRate after setting hdnShowHideRateField,
                     ' because the script reads that field to decide whether the rate column shows.
@@ -212,7 +206,7 @@ Partial Public Class EMR_IPInvestigation
             End If
 
             '--------------Rev Start 36.0---------------
-            If _setDtoObj.HideInvgstPrescRates = "Y" Then
+            If _hospitalSettings.HideInvgstPrescRates = "Y" Then
                 ' HideInvgstPrescRates is a hospital setting and must be exactly "Y" to hide the
                 ' rate columns; any other value leaves them visible.
                 _commonFunctions.RunScript(Me, "$('.EMRInvgstRateHide').css('display', 'none');", True)
@@ -220,7 +214,7 @@ Partial Public Class EMR_IPInvestigation
             End If
             '--------------Rev End 36.0---------------
             '-----------------------Rev Begin 57.0----------------------------------
-            _setBL.RunScript(Me, "HideData('" & System.Web.HttpUtility.JavaScriptStringEncode(Request("PageFrom")) & "');", False)
+            _commonFunctions.RunScript(Me, "HideData('" & System.Web.HttpUtility.JavaScriptStringEncode(Request("PageFrom")) & "');", False)
 
             ' These scripts are registered on every request, after HideData, so filters, filled
             ' dates and the show-all state are redrawn after each postback.
@@ -236,7 +230,7 @@ Partial Public Class EMR_IPInvestigation
 
             ' The log entry records the method name, the message and the raw URL; the exception is
             ' not rethrown, and the user is told.
-            _setBL.AddToLogFile("Method : " & System.Reflection.MethodBase.GetCurrentMethod().Name & " , Exception: " & ex.Message & " Exception Path : " & System.Web.HttpContext.Current.Request.RawUrl, ex, "", "")
+            _commonFunctions.AddToLogFile("Method : " & System.Reflection.MethodBase.GetCurrentMethod().Name & " , Exception: " & ex.Message & " Exception Path : " & System.Web.HttpContext.Current.Request.RawUrl, ex, "", "")
             RunScript("ShowError('Error','Failed to Load Investigation');", False)
 
         End Try

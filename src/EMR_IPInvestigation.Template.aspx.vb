@@ -19,9 +19,6 @@ Partial Class EMR_IPInvestigation
             Dim dtDirItem As New DataTable
             Dim row As DataRow
             Dim Itmcount As Integer = 0
-            Dim Blldamt As String = ""
-            Dim billamount As String
-            Dim btmamnt As String
             Dim ipbll As New IPConsultBLL
             Dim InsBll As New InsuranceBLL
             Dim InsDto As New InsuranceDto
@@ -74,51 +71,50 @@ Partial Class EMR_IPInvestigation
             hdnShowDesc.Value = showDesc
             ' Rebuilds the current grid contents into dtDirItem. The rebind below replaces the
             ' grid's data source, so rows not copied here would drop out of the list.
-            For SelectedItem As Integer = 0 To grdItem.Rows.Count - 1
+            For rowIndex As Integer = 0 To grdItem.Rows.Count - 1
                 row = dtDirItem.NewRow()
-                row("PdCode") = CType(grdItem.Rows(SelectedItem).FindControl("txtPdCode"), HtmlInputHidden).Value
-                row("Description") = CType(grdItem.Rows(SelectedItem).FindControl("divItem"), HtmlGenericControl).InnerText
-                row("Remarks") = CType(grdItem.Rows(SelectedItem).FindControl("txtRemarks"), HtmlTextArea).Value
-                row("Scheme") = CType(grdItem.Rows(SelectedItem).FindControl("txtScheme"), HtmlInputHidden).Value
-                row("ApprovalRequired") = CType(grdItem.Rows(SelectedItem).FindControl("txtApprovalRequired"), HtmlInputHidden).Value
-                row("OutletCode") = CType(grdItem.Rows(SelectedItem).FindControl("txtOutletCode"), HtmlInputHidden).Value
-                row("CPT") = grdItem.Rows(SelectedItem).Cells(5).Text
-                row("ReqDate") = CType(grdItem.Rows(SelectedItem).FindControl("divDate"), HtmlGenericControl).InnerText
-                row("CPT") = CType(grdItem.Rows(SelectedItem).FindControl("hidCPT"), HtmlInputHidden).Value
-                row("Rate") = CType(grdItem.Rows(SelectedItem).FindControl("txtRate"), HtmlInputText).Value
-                row("ApprovalStatus") = CType(grdItem.Rows(SelectedItem).FindControl("txtApprovalStatus"), HtmlInputHidden).Value
-                row("Billed") = CType(grdItem.Rows(SelectedItem).FindControl("txtBilledStatus"), HtmlInputHidden).Value
+                row("PdCode") = CType(grdItem.Rows(rowIndex).FindControl("txtPdCode"), HtmlInputHidden).Value
+                row("Description") = CType(grdItem.Rows(rowIndex).FindControl("divItem"), HtmlGenericControl).InnerText
+                row("Remarks") = CType(grdItem.Rows(rowIndex).FindControl("txtRemarks"), HtmlTextArea).Value
+                row("Scheme") = CType(grdItem.Rows(rowIndex).FindControl("txtScheme"), HtmlInputHidden).Value
+                row("ApprovalRequired") = CType(grdItem.Rows(rowIndex).FindControl("txtApprovalRequired"), HtmlInputHidden).Value
+                row("OutletCode") = CType(grdItem.Rows(rowIndex).FindControl("txtOutletCode"), HtmlInputHidden).Value
+                row("ReqDate") = CType(grdItem.Rows(rowIndex).FindControl("divDate"), HtmlGenericControl).InnerText
+                row("CPT") = CType(grdItem.Rows(rowIndex).FindControl("hidCPT"), HtmlInputHidden).Value
+                row("Rate") = CType(grdItem.Rows(rowIndex).FindControl("txtRate"), HtmlInputText).Value
+                row("ApprovalStatus") = CType(grdItem.Rows(rowIndex).FindControl("txtApprovalStatus"), HtmlInputHidden).Value
+                row("Billed") = CType(grdItem.Rows(rowIndex).FindControl("txtBilledStatus"), HtmlInputHidden).Value
 
-                row("Status") = CType(grdItem.Rows(SelectedItem).FindControl("hdnStatus"), HtmlInputHidden).Value
-                row("ItemSlno") = Val(CType(grdItem.Rows(SelectedItem).FindControl("txtItemSlno"), HtmlInputHidden).Value)
-                row("PROCNAME") = CType(grdItem.Rows(SelectedItem).FindControl("txtProcName"), HtmlInputHidden).Value
-                row("LabStatus") = CType(grdItem.Rows(SelectedItem).FindControl("txtLabStatus"), HtmlInputHidden).Value
-                row("FUTUREDATE") = CType(grdItem.Rows(SelectedItem).FindControl("txtfuturedate"), HtmlInputText).Value
+                row("Status") = CType(grdItem.Rows(rowIndex).FindControl("hdnStatus"), HtmlInputHidden).Value
+                row("ItemSlno") = Val(CType(grdItem.Rows(rowIndex).FindControl("txtItemSlno"), HtmlInputHidden).Value)
+                row("PROCNAME") = CType(grdItem.Rows(rowIndex).FindControl("txtProcName"), HtmlInputHidden).Value
+                row("LabStatus") = CType(grdItem.Rows(rowIndex).FindControl("txtLabStatus"), HtmlInputHidden).Value
+                row("FUTUREDATE") = CType(grdItem.Rows(rowIndex).FindControl("txtfuturedate"), HtmlInputText).Value
                 ' Whether a row is a future request is read from its posted flag, from which
                 ' RowDataBound hides its date box. A row for now drops any requested date.
-                If CType(grdItem.Rows(SelectedItem).FindControl("hdnFutureRequest"), HtmlInputHidden).Value <> "true" Then
+                If CType(grdItem.Rows(rowIndex).FindControl("hdnFutureRequest"), HtmlInputHidden).Value <> "true" Then
                     row("IsFutureRequest") = "false"
                     row("RequestedDate") = ""
                 Else
                     row("IsFutureRequest") = "true"
-                    If (CType(grdItem.Rows(SelectedItem).FindControl("hdnReqestedDate"), HtmlInputHidden).Value = "") Then
+                    If (CType(grdItem.Rows(rowIndex).FindControl("hdnReqestedDate"), HtmlInputHidden).Value = "") Then
                         row("RequestedDate") = ""
                     Else
-                        row("RequestedDate") = CType(grdItem.Rows(SelectedItem).FindControl("hdnReqestedDate"), HtmlInputHidden).Value
+                        row("RequestedDate") = CType(grdItem.Rows(rowIndex).FindControl("hdnReqestedDate"), HtmlInputHidden).Value
                     End If
                 End If
-                row("PRslno") = CType(grdItem.Rows(SelectedItem).FindControl("hdnPrSlno"), HtmlInputHidden).Value
-                row("PROCD_PRIORITY") = CType(grdItem.Rows(SelectedItem).FindControl("ddlPriority"), DropDownList).SelectedValue
-                row("UserCode") = CType(grdItem.Rows(SelectedItem).FindControl("hdnUserCode"), HtmlInputHidden).Value
-                row("ReportType") = CType(grdItem.Rows(SelectedItem).FindControl("hdnReportType"), HtmlInputHidden).Value
-                row("Plain") = CType(grdItem.Rows(SelectedItem).FindControl("hdnPlain"), HtmlInputHidden).Value
-                row("IVContrast") = CType(grdItem.Rows(SelectedItem).FindControl("hdnIVContrast"), HtmlInputHidden).Value
-                row("RectalContrast") = CType(grdItem.Rows(SelectedItem).FindControl("hdnRectalContrast"), HtmlInputHidden).Value
-                row("OralContrast") = CType(grdItem.Rows(SelectedItem).FindControl("hdnOralContrast"), HtmlInputHidden).Value
-                row("Mannitol") = CType(grdItem.Rows(SelectedItem).FindControl("txtMannitol"), HtmlTextArea).Value
-                row("pgc_OrderChecklist") = CType(grdItem.Rows(SelectedItem).FindControl("hdnChecklist"), HtmlInputHidden).Value
-                row("pgc_checklistmandat") = CType(grdItem.Rows(SelectedItem).FindControl("hdnChecklistmandat"), HtmlInputHidden).Value
-                row("testGroup") = CType(grdItem.Rows(SelectedItem).FindControl("hdntestGroup"), HtmlInputHidden).Value
+                row("PRslno") = CType(grdItem.Rows(rowIndex).FindControl("hdnPrSlno"), HtmlInputHidden).Value
+                row("PROCD_PRIORITY") = CType(grdItem.Rows(rowIndex).FindControl("ddlPriority"), DropDownList).SelectedValue
+                row("UserCode") = CType(grdItem.Rows(rowIndex).FindControl("hdnUserCode"), HtmlInputHidden).Value
+                row("ReportType") = CType(grdItem.Rows(rowIndex).FindControl("hdnReportType"), HtmlInputHidden).Value
+                row("Plain") = CType(grdItem.Rows(rowIndex).FindControl("hdnPlain"), HtmlInputHidden).Value
+                row("IVContrast") = CType(grdItem.Rows(rowIndex).FindControl("hdnIVContrast"), HtmlInputHidden).Value
+                row("RectalContrast") = CType(grdItem.Rows(rowIndex).FindControl("hdnRectalContrast"), HtmlInputHidden).Value
+                row("OralContrast") = CType(grdItem.Rows(rowIndex).FindControl("hdnOralContrast"), HtmlInputHidden).Value
+                row("Mannitol") = CType(grdItem.Rows(rowIndex).FindControl("txtMannitol"), HtmlTextArea).Value
+                row("pgc_OrderChecklist") = CType(grdItem.Rows(rowIndex).FindControl("hdnChecklist"), HtmlInputHidden).Value
+                row("pgc_checklistmandat") = CType(grdItem.Rows(rowIndex).FindControl("hdnChecklistmandat"), HtmlInputHidden).Value
+                row("testGroup") = CType(grdItem.Rows(rowIndex).FindControl("hdntestGroup"), HtmlInputHidden).Value
                 ' After the loop, Itmcount holds the ItemSlno of the last grid row, not the
                 ' largest one. It is 0 when the grid is empty. Val turns a blank or non-numeric
                 ' serial into 0.
@@ -162,10 +158,10 @@ Partial Class EMR_IPInvestigation
                 End If
             End If
 
-            Dim dtItmns As New DataTable
+            Dim dtTemplateItems As New DataTable
             ' The template is fetched with the scheme and room codes and the insurance flag, so it
             ' returns the iprate, ipApproved and IpSchemeCovered columns used below.
-            dtItmns = invBll.GetTemplateItems(InvestigationDto.InvestigationType.Radiology, Request("DoCode"), True, scode, Rcode, isInsId,
+            dtTemplateItems = invBll.GetTemplateItems(InvestigationDto.InvestigationType.Radiology, Request("DoCode"), True, scode, Rcode, isInsId,
                                               hidPdCode.Value, Session("HoCode").ToString.Trim)
             ' The ICD mapping check runs only when mapping is switched on and hdnICDProMapBool is
             ' still false. That flag is set back to false once an item has been added.
@@ -173,7 +169,6 @@ Partial Class EMR_IPInvestigation
                 Dim ipDiagBll As New IpDiagnosisBLL()
                 Dim dtPrvDiagnosis As New DataTable()
                 Dim lstPrvICDCodes As New List(Of String)
-                Dim lstGenICDCodes As New List(Of String)
                 Dim diagbll As New DiagnosisBLL()
                 Dim validFlag As Boolean = True
                 cnslDto = ipbll.GetIPConsultation(Request("IpNo"), Request("Pt_no"), Request("DoCode"))
@@ -192,8 +187,8 @@ Partial Class EMR_IPInvestigation
 
                 ' One unmapped item is enough to stop the whole template. Nothing is added, and
                 ' the alert asks about the template as a whole.
-                If (dtItmns.Rows.Count > 0 And validFlag = True) Then
-                    For Each r As DataRow In dtItmns.Rows
+                If (dtTemplateItems.Rows.Count > 0 And validFlag = True) Then
+                    For Each r As DataRow In dtTemplateItems.Rows
                         If (diagbll.CheckIfProcMappedToICD(lstPrvICDCodes, r("PDCode").ToString.Trim, False) = False) Then
                             ' Sender and event args are stored in Session before the alert script
                             ' is queued.
@@ -207,22 +202,22 @@ Partial Class EMR_IPInvestigation
                 End If
             End If
 
-            If (dtItmns IsNot Nothing AndAlso dtItmns.Rows.Count > 0) Then
+            If (dtTemplateItems IsNot Nothing AndAlso dtTemplateItems.Rows.Count > 0) Then
                 ' These columns are added because the template table does not carry them. They are
                 ' filled in per item before the item is copied into the list.
-                dtItmns.Columns.Add(New DataColumn("SchemeCode"))
-                dtItmns.Columns.Add(New DataColumn("ApprovalRequired"))
-                dtItmns.Columns.Add(New DataColumn("Scheme"))
-                dtItmns.Columns.Add(New DataColumn("Rate"))
+                dtTemplateItems.Columns.Add(New DataColumn("SchemeCode"))
+                dtTemplateItems.Columns.Add(New DataColumn("ApprovalRequired"))
+                dtTemplateItems.Columns.Add(New DataColumn("Scheme"))
+                dtTemplateItems.Columns.Add(New DataColumn("Rate"))
                 ' Starts at hidIndex rather than 0. When a confirmation dialog stops the run,
                 ' hidIndex keeps the position of the item that raised it, so the next postback
                 ' resumes at that item instead of re-processing the whole template.
-                For intI As Integer = hidIndex.Value To dtItmns.Rows.Count - 1
+                For intI As Integer = hidIndex.Value To dtTemplateItems.Rows.Count - 1
                     ' An item that is already in the list and unbilled is not added again. Its
                     ' description goes into the warning text instead.
-                    If (dtDirItem.Select("PDCode='" & dtItmns.Rows(intI)("PDCode") & "' and Billed='N' ").Count = 0) Then
+                    If (dtDirItem.Select("PDCode='" & dtTemplateItems.Rows(intI)("PDCode") & "' and Billed='N' ").Count = 0) Then
                         Dim drTmpl As DataRow
-                        drTmpl = dtItmns.Rows(intI)
+                        drTmpl = dtTemplateItems.Rows(intI)
                         ' With a scheme, the rate comes from iprate, then PDNRATE, then ProcRate,
                         ' using the first one that is not null. Without a scheme, only PDNRATE and
                         ' ProcRate are used, and no approval or scheme coverage applies.
@@ -267,7 +262,7 @@ Partial Class EMR_IPInvestigation
                             drTmpl("SchemeCode") = ""
                         End If
                         Dim requestedProc As DataTable
-                        requestedProc = invBll.CheckItemBilled(dtItmns.Rows(intI)("PDCode").ToString.Trim, Request("PT_No"), Request("IpNo"))
+                        requestedProc = invBll.CheckItemBilled(dtTemplateItems.Rows(intI)("PDCode").ToString.Trim, Request("PT_No"), Request("IpNo"))
                         If Not (requestedProc Is Nothing) AndAlso requestedProc.Rows.Count > 0 Then
                             ' Rows marked 'N' skip the item and add it to the "already requested
                             ' and not billed" warning. The result check below runs only when
@@ -275,24 +270,24 @@ Partial Class EMR_IPInvestigation
                             Dim dr As DataRow() = requestedProc.Select("MARK='N'", "")
                             If Not (dr Is Nothing) And dr.Count > 0 Then
                                 If (hidValidationMessage.Value <> "") Then
-                                    hidValidationMessage.Value = hidValidationMessage.Value.ToString & " , " & dtItmns.Rows(intI)("DESCRIPTION").ToString
+                                    hidValidationMessage.Value = hidValidationMessage.Value.ToString & " , " & dtTemplateItems.Rows(intI)("DESCRIPTION").ToString
                                 Else
-                                    hidValidationMessage.Value = dtItmns.Rows(intI)("DESCRIPTION").ToString
+                                    hidValidationMessage.Value = dtTemplateItems.Rows(intI)("DESCRIPTION").ToString
                                 End If
                                 Continue For
                             Else
                                 Dim checkeditem As Integer
-                                checkeditem = invBll.GetResultcheckedItem(dtItmns.Rows(intI)("PDCode").ToString.Trim, Request("Pt_No"), Request("IpNo"))
+                                checkeditem = invBll.GetResultcheckedItem(dtTemplateItems.Rows(intI)("PDCode").ToString.Trim, Request("Pt_No"), Request("IpNo"))
                                 ' A checkeditem value of 2 triggers the result confirmation.
                                 ' hidResultEntry = "0" means the user has not yet confirmed it for
                                 ' this item.
                                 If (hidResultEntry.Value = "0" And checkeditem = 2) Then
-                                    Dim dtmess As String = "<b>" & dtItmns.Rows(intI)("DESCRIPTION").ToString & "  already requested and  result not entered yet.</b>"
-                                    dtmess = dtmess & "<h4>Are you sure to continue with same procedure?</h4>"
+                                    Dim strMessage As String = "<b>" & dtTemplateItems.Rows(intI)("DESCRIPTION").ToString & "  already requested and  result not entered yet.</b>"
+                                    strMessage = strMessage & "<h4>Are you sure to continue with same procedure?</h4>"
                                     ' The message goes inside a single-quoted JavaScript string,
                                     ' so it must pass through JavaScriptStringEncode. A quote in a
                                     ' description would otherwise end the string early.
-                                    Fn.RunScript(Me, " $('#DivCon').html('" & HttpUtility.JavaScriptStringEncode(dtmess) & "');", True)
+                                    Fn.RunScript(Me, " $('#DivCon').html('" & HttpUtility.JavaScriptStringEncode(strMessage) & "');", True)
                                     Fn.RunScript(Me, "$('#dialogconfirm').data('callfrom','template');", True)
                                     Fn.RunScript(Me, "$('#dialogconfirm').attr('callfrom','template');$('#dialogconfirm').attr('CoCode','" & HttpUtility.JavaScriptStringEncode(hidPdCode.Value) & "');", True)
                                     Fn.RunScript(Me, "$('#dialogconfirm').dialog('open');", True)
@@ -304,34 +299,34 @@ Partial Class EMR_IPInvestigation
                         ' A hidDurationcheck value of 0 means the repeat-duration warning has not
                         ' yet been confirmed for the current item.
                         If hidDurationcheck.Value = 0 Then
-                            Dim dt1 As DataTable
-                            dt1 = invBll.CheckRepeatDuration(dtItmns.Rows(intI)("PDCode").ToString.Trim, Request("PT_NO").ToString.Trim)
-                            If Not (dt1 Is Nothing) AndAlso dt1.Rows.Count > 0 Then
+                            Dim dtRepeatdetail As DataTable
+                            dtRepeatdetail = invBll.CheckRepeatDuration(dtTemplateItems.Rows(intI)("PDCode").ToString.Trim, Request("PT_NO").ToString.Trim)
+                            If Not (dtRepeatdetail Is Nothing) AndAlso dtRepeatdetail.Rows.Count > 0 Then
                                 ' A null or zero repeat duration means the test has no minimum
                                 ' interval. A null BillDate also skips the check.
-                                If Not IsDBNull(dt1.Rows(0)("PDN_REPEATDURATION")) AndAlso dt1.Rows(0)("PDN_REPEATDURATION") > 0 Then
-                                    If Not IsDBNull(dt1.Rows(0)("BillDate")) Then
-                                        Dim drprevdt As Date
-                                        Dim drcurrentbillDt As Date
-                                        Dim datedif As Double
+                                If Not IsDBNull(dtRepeatdetail.Rows(0)("PDN_REPEATDURATION")) AndAlso dtRepeatdetail.Rows(0)("PDN_REPEATDURATION") > 0 Then
+                                    If Not IsDBNull(dtRepeatdetail.Rows(0)("BillDate")) Then
+                                        Dim dtBill As Date
+                                        Dim dtNow As Date
+                                        Dim DateDiff As Double
                                         ' The current time is formatted and parsed with the same
                                         ' 12-hour pattern as BillDate, so both dates are read the
                                         ' same way before they are subtracted.
-                                        Fn.ConvertToDate(Date.Now.ToString("dd/MM/yyyy hh:mm:ss tt", System.Globalization.CultureInfo.InvariantCulture), drcurrentbillDt, "dd/MM/yyyy hh:mm:ss tt")
-                                        Fn.ConvertToDate(dt1.Rows(0)("BillDate"), drprevdt, "dd/MM/yyyy hh:mm:ss tt")
+                                        Fn.ConvertToDate(Date.Now.ToString("dd/MM/yyyy hh:mm:ss tt", System.Globalization.CultureInfo.InvariantCulture), dtNow, "dd/MM/yyyy hh:mm:ss tt")
+                                        Fn.ConvertToDate(dtRepeatdetail.Rows(0)("BillDate"), dtBill, "dd/MM/yyyy hh:mm:ss tt")
                                         ' TotalDays keeps the fraction of a day. For example, a
                                         ' bill 3.5 days ago against a 7-day duration gives 3.5 <
                                         ' 7, so the warning is shown.
-                                        datedif = (drcurrentbillDt - drprevdt).TotalDays
+                                        DateDiff = (dtNow - dtBill).TotalDays
 
-                                        If datedif < dt1.Rows(0)("PDN_REPEATDURATION") Then
-                                            Dim strmess As String = "<h3>Investigation Should Be Done Over A Specific Period.</h3></br>"
-                                            strmess = strmess & "<span>Procedure  &nbsp; &nbsp; &nbsp;&nbsp; :</span> &nbsp; <b>" & dt1.Rows(0)("PDC_DESC") & "</b></br></br>"
-                                            strmess = strmess & "<span>Test duration  &nbsp; :</span> &nbsp; <b>" & dt1.Rows(0)("PDN_REPEATDURATION") & " days</b></br></br>"
-                                            strmess = strmess & "<span>Result Entered On &nbsp;  : </span> &nbsp; <b>" & dt1.Rows(0)("BillDate") & "</b></br></br>"
-                                            strmess = strmess & "<h4>Are you sure to continue with same procedure?</h4>"
+                                        If DateDiff < dtRepeatdetail.Rows(0)("PDN_REPEATDURATION") Then
+                                            Dim strMessage As String = "<h3>Investigation Should Be Done Over A Specific Period.</h3></br>"
+                                            strMessage = strMessage & "<span>Procedure  &nbsp; &nbsp; &nbsp;&nbsp; :</span> &nbsp; <b>" & dtRepeatdetail.Rows(0)("PDC_DESC") & "</b></br></br>"
+                                            strMessage = strMessage & "<span>Test duration  &nbsp; :</span> &nbsp; <b>" & dtRepeatdetail.Rows(0)("PDN_REPEATDURATION") & " days</b></br></br>"
+                                            strMessage = strMessage & "<span>Result Entered On &nbsp;  : </span> &nbsp; <b>" & dtRepeatdetail.Rows(0)("BillDate") & "</b></br></br>"
+                                            strMessage = strMessage & "<h4>Are you sure to continue with same procedure?</h4>"
                                             hidIndex.Value = intI
-                                            Fn.RunScript(Me, " $('#divRepeat').html('" & HttpUtility.JavaScriptStringEncode(strmess) & "');", True)
+                                            Fn.RunScript(Me, " $('#divRepeat').html('" & HttpUtility.JavaScriptStringEncode(strMessage) & "');", True)
                                             Fn.RunScript(Me, "$('#dialogDurationconfirm').data('callfrom','template');", True)
                                             Fn.RunScript(Me, "$('#dialogDurationconfirm').dialog('open');", True)
                                             Exit Sub
@@ -342,24 +337,24 @@ Partial Class EMR_IPInvestigation
                         End If
                         hdnICDProMapBool.Value = False
                         row = dtDirItem.NewRow()
-                        row("PdCode") = dtItmns.Rows(intI)("PDCode")
+                        row("PdCode") = dtTemplateItems.Rows(intI)("PDCode")
 
-                        row("Description") = dtItmns.Rows(intI)("Description")
+                        row("Description") = dtTemplateItems.Rows(intI)("Description")
 
                         row("ReqDate") = ""
                         row("Remarks") = ""
-                        row("CPT") = dtItmns.Rows(intI)("CPT")
+                        row("CPT") = dtTemplateItems.Rows(intI)("CPT")
 
-                        row("Rate") = dtItmns.Rows(intI)("Rate")
+                        row("Rate") = dtTemplateItems.Rows(intI)("Rate")
 
-                        row("Scheme") = dtItmns.Rows(intI)("Scheme")
-                        row("ApprovalRequired") = dtItmns.Rows(intI)("ApprovalRequired")
-                        row("OutletCode") = dtItmns.Rows(intI)("OutletCode")
+                        row("Scheme") = dtTemplateItems.Rows(intI)("Scheme")
+                        row("ApprovalRequired") = dtTemplateItems.Rows(intI)("ApprovalRequired")
+                        row("OutletCode") = dtTemplateItems.Rows(intI)("OutletCode")
                         row("ApprovalStatus") = ""
 
                         row("Billed") = "N"
                         row("Status") = "New"
-                        row("PROCNAME") = dtItmns.Rows(intI)("PROCNAME")
+                        row("PROCNAME") = dtTemplateItems.Rows(intI)("PROCNAME")
                         row("FUTUREDATE") = ""
                         row("IsFutureRequest") = "false"
                         row("RequestedDate") = ""
@@ -373,8 +368,8 @@ Partial Class EMR_IPInvestigation
                         row("RectalContrast") = ""
                         row("OralContrast") = ""
                         row("Mannitol") = ""
-                        row("pgc_OrderChecklist") = dtItmns.Rows(intI)("pgc_OrderChecklist")
-                        row("pgc_checklistmandat") = dtItmns.Rows(intI)("pgc_checklistmandat")
+                        row("pgc_OrderChecklist") = dtTemplateItems.Rows(intI)("pgc_OrderChecklist")
+                        row("pgc_checklistmandat") = dtTemplateItems.Rows(intI)("pgc_checklistmandat")
                         row("testGroup") = "N"
                         dtDirItem.Rows.Add(row)
                         dtDirItem.AcceptChanges()
@@ -402,13 +397,13 @@ Partial Class EMR_IPInvestigation
                         End If
                         ' The last grid row is the one just appended, so focus moves to its
                         ' remarks box.
-                        Dim itce As System.Web.UI.Control = grdItem.Rows(grdItem.Rows.Count - 1).FindControl("txtRemarks")
-                        itce.Focus()
+                        Dim remarksBox As System.Web.UI.Control = grdItem.Rows(grdItem.Rows.Count - 1).FindControl("txtRemarks")
+                        remarksBox.Focus()
                     Else
                         If (hidValidationMessage.Value <> "") Then
-                            hidValidationMessage.Value = hidValidationMessage.Value.ToString & " , " & dtItmns.Rows(intI)("DESCRIPTION").ToString
+                            hidValidationMessage.Value = hidValidationMessage.Value.ToString & " , " & dtTemplateItems.Rows(intI)("DESCRIPTION").ToString
                         Else
-                            hidValidationMessage.Value = dtItmns.Rows(intI)("DESCRIPTION").ToString
+                            hidValidationMessage.Value = dtTemplateItems.Rows(intI)("DESCRIPTION").ToString
                         End If
                     End If
                 Next
@@ -420,7 +415,6 @@ Partial Class EMR_IPInvestigation
             ' leaves hidIndex, hidResultEntry and hidDurationcheck as they were, so the resumed
             ' run keeps its position and confirmations. Resetting all three here makes the next
             ' template start clean.
-            billamount = lblUnbilledAmt.Text
             hidResultEntry.Value = 0
             hidIndex.Value = 0
             hidDurationcheck.Value = 0
