@@ -54,7 +54,7 @@ Partial Class EMR_IPInvestigation
         ' The cast runs before the Try, so a failure here is not caught or logged by the handler
         ' below.
         Dim row As GridViewRow = DirectCast(DirectCast(e.CommandSource, Control).Parent.Parent, GridViewRow)
-        Dim hidStatus As New System.Web.UI.HtmlControls.HtmlInputHidden
+        Dim hidStatus As System.Web.UI.HtmlControls.HtmlInputHidden
         Try
             Select Case e.CommandName
                 Case "RemoveItem"
@@ -89,7 +89,7 @@ Partial Class EMR_IPInvestigation
                             drn("PROCNAME") = CType(grdItem.Rows(i).FindControl("txtProcName"), HtmlInputHidden).Value
                             drn("ItemSlno") = CType(grdItem.Rows(i).FindControl("txtItemSlno"), HtmlInputHidden).Value
                             Dim objIPInvestigationBLL As New IPInvestigationBLL
-                            Dim PROC_CASHCODE As String = CType(grdItem.Rows(i).FindControl("txtPdCode"), HtmlInputControl).Value
+                            Dim procCode As String = CType(grdItem.Rows(i).FindControl("txtPdCode"), HtmlInputControl).Value
 
                             drn("PRSlno") = CType(grdItem.Rows(i).FindControl("hdnPrSlno"), HtmlInputHidden).Value
 
@@ -98,10 +98,10 @@ Partial Class EMR_IPInvestigation
                             ' billed flag as it was. Request("DoCode") and Request("pt_no") must
                             ' be present, because Trim on a missing value throws and ends up in
                             ' the Catch.
-                            Dim ocsSlno As String = objIPInvestigationBLL.CheckItemBilling(PROC_CASHCODE.Trim, drn("ReqDate").ToString.Trim, Request("DoCode").Trim, Request("pt_no").Trim, CStr(drn("PRSlno")), 0)
-                            If ocsSlno = "N" Then
+                            Dim billedStatus As String = objIPInvestigationBLL.CheckItemBilling(procCode.Trim, drn("ReqDate").ToString.Trim, Request("DoCode").Trim, Request("pt_no").Trim, CStr(drn("PRSlno")), 0)
+                            If billedStatus = "N" Then
                                 drn("Billed") = "N"
-                            ElseIf ocsSlno = "Y" Then
+                            ElseIf billedStatus = "Y" Then
                                 drn("Billed") = "Y"
                                 drn("Status") = CType(grdItem.Rows(i).FindControl("hdnStatus"), HtmlInputHidden).Value
 
@@ -190,13 +190,13 @@ Partial Class EMR_IPInvestigation
                             drn("PROCNAME") = CType(grdItem.Rows(i).FindControl("txtProcName"), HtmlInputHidden).Value
                             drn("ItemSlno") = CType(grdItem.Rows(i).FindControl("txtItemSlno"), HtmlInputHidden).Value
                             Dim objIPInvestigationBLL As New IPInvestigationBLL
-                            Dim PROC_CASHCODE As String = CType(grdItem.Rows(i).FindControl("txtPdCode"), HtmlInputControl).Value
+                            Dim procCode As String = CType(grdItem.Rows(i).FindControl("txtPdCode"), HtmlInputControl).Value
                             drn("PRSlno") = CType(grdItem.Rows(i).FindControl("hdnPrSlno"), HtmlInputHidden).Value
 
-                            Dim ocsSlno As String = objIPInvestigationBLL.CheckItemBilling(PROC_CASHCODE.Trim, drn("ReqDate").ToString.Trim, Request("DoCode").Trim, Request("pt_no").Trim, CStr(drn("PRSlno")), 0)
-                            If ocsSlno = "N" Then
+                            Dim billedStatus As String = objIPInvestigationBLL.CheckItemBilling(procCode.Trim, drn("ReqDate").ToString.Trim, Request("DoCode").Trim, Request("pt_no").Trim, CStr(drn("PRSlno")), 0)
+                            If billedStatus = "N" Then
                                 drn("Billed") = "N"
-                            ElseIf ocsSlno = "Y" Then
+                            ElseIf billedStatus = "Y" Then
                                 drn("Billed") = "Y"
                                 drn("Status") = CType(grdItem.Rows(i).FindControl("hdnStatus"), HtmlInputHidden).Value
 
@@ -284,8 +284,6 @@ Partial Class EMR_IPInvestigation
                             drn("Status") = CType(grdItem.Rows(i).FindControl("hdnStatus"), HtmlInputHidden).Value
                             drn("PROCNAME") = CType(grdItem.Rows(i).FindControl("txtProcName"), HtmlInputHidden).Value
                             drn("ItemSlno") = CType(grdItem.Rows(i).FindControl("txtItemSlno"), HtmlInputHidden).Value
-                            Dim objIPInvestigationBLL As New IPInvestigationBLL
-                            Dim PROC_CASHCODE As String = CType(grdItem.Rows(i).FindControl("txtPdCode"), HtmlInputControl).Value
                             drn("PRSlno") = CType(grdItem.Rows(i).FindControl("hdnPrSlno"), HtmlInputHidden).Value
                             ' Rows that are not Saved are always shown as unbilled in this case.
                             drn("Billed") = "N"
@@ -364,10 +362,10 @@ Partial Class EMR_IPInvestigation
                     dtNewItemGrid = objIpDiagBLL.LoadDiagnosis(Request("pt_no"), 0, Nothing, Request("DoCode"), Request("IPNo"), "")
                     If Not dtNewItemGrid Is Nothing Then
                         If dtNewItemGrid.Rows.Count > 0 Then
-                            For Each drItem As System.Data.DataRow In dtNewItemGrid.Rows
+                            For Each drDiagnosis As System.Data.DataRow In dtNewItemGrid.Rows
                                 ' Each diagnosis is appended with a leading comma. Two rows A/X1
                                 ' and B/X2 give ",A(X1),B(X2)". With no rows the text stays empty.
-                                diagDesc = diagDesc & "," & drItem("ICD_DESC") & "(" & drItem("ICD_CODE") & ")"
+                                diagDesc = diagDesc & "," & drDiagnosis("ICD_DESC") & "(" & drDiagnosis("ICD_CODE") & ")"
                             Next
                         End If
                     End If
@@ -382,20 +380,20 @@ Partial Class EMR_IPInvestigation
                             hidSerailNo.Value = itemdetail(1).ToString()
                             Dim procedureCode As String = CType(grdItem.Rows(i).FindControl("txtPdCode"), HtmlInputHidden).Value
                             hidProcedureCode.Value = procedureCode
-                            Dim drItem() As DataRow
+                            Dim drPathology() As DataRow
                             If Not _dtPathology Is Nothing Then
                                 If _dtPathology.Rows.Count > 0 Then
                                     ' The codes are placed inside single quotes in the filter.
                                     ' They must contain no quote character, or Select raises an
                                     ' error.
                                     If _dtPathology.Select("Pdcode='" & hidProcedureCode.Value & "' and ItemSlno='" & hidSerailNo.Value & "' ").Count > 0 Then
-                                        drItem = _dtPathology.Select("Pdcode='" & hidProcedureCode.Value & "' and ItemSlno='" & hidSerailNo.Value & "' ")
-                                        If drItem.Count > 0 Then
+                                        drPathology = _dtPathology.Select("Pdcode='" & hidProcedureCode.Value & "' and ItemSlno='" & hidSerailNo.Value & "' ")
+                                        If drPathology.Count > 0 Then
                                             ' If several saved rows match, each one overwrites the
                                             ' form fields in turn, so the last match wins. A
                                             ' DBNull field leaves that control holding whatever
                                             ' value it had before.
-                                            For Each drn In drItem
+                                            For Each drn In drPathology
                                                 If IsDBNull(drn("ReqType")) = False Then
                                                     rbtnlrequesttype.SelectedValue = drn("ReqType").ToString()
                                                 End If

@@ -16,8 +16,8 @@ Partial Public Class EMR_IPInvestigation
     Protected Sub btnSave_ServerClick(sender As Object, e As EventArgs) Handles btSave.Click
 
         Try
-            Dim objIPDiacharge As New Cylaza.Mediware.CAS.Domain.IPDischargeBLL
-            Dim Status As String = objIPDiacharge.CheckDischarge(Request("IPNo"))
+            Dim objIPDischarge As New Cylaza.Mediware.CAS.Domain.IPDischargeBLL
+            Dim Status As String = objIPDischarge.CheckDischarge(Request("IPNo"))
             'Check whether patient is discharged 
             If Status <> "" Then
                 ' A non-empty status from CheckDischarge means the patient is discharged. The save
@@ -81,7 +81,6 @@ Partial Public Class EMR_IPInvestigation
 
             If e.Row.RowType = DataControlRowType.DataRow Then
                 Dim hdnStatus As New HtmlInputHidden
-                Dim objBLL As New IPInvestigationBLL()
                 hdnStatus = e.Row.FindControl("hdnStatus")
                 ' A removed row stays in the grid but is not rendered, and it is left out of the
                 ' billed and unbilled totals below.
@@ -115,8 +114,6 @@ Partial Public Class EMR_IPInvestigation
                     ddlPriority.SelectedValue = "H"
                 End If
 
-                Dim durationText As New HtmlInputText
-                Dim hdnBilledStatus As New HtmlInputHidden
                 Dim imgApproval As New HtmlImage
                 Dim imgInsurance As New HtmlImage
                 imgInsurance = e.Row.FindControl("imgInsurance")
@@ -199,7 +196,6 @@ Partial Public Class EMR_IPInvestigation
                 Dim hdnTxt As HtmlInputHidden = CType(e.Row.FindControl("txtBilledStatus"), HtmlInputHidden)
                 hdnStatus = e.Row.FindControl("hdnStatus")
                 If hdnStatus.Value <> "Removed" Then
-                    Dim rateText As String = e.Row.Cells(6).Text
                     If hdnTxt.Value = "Y" Then
                         Dim txtBilled As HtmlInputText = (CType(e.Row.FindControl("txtRate"), HtmlInputText))
                         ' Totals build up across rows, so the label must hold a number before

@@ -25,8 +25,7 @@ Partial Class EMR_IPInvestigation
         Dim dtDate As DateTime
         Dim dtPrimaryDiagnosis As New DataTable
 
-        Dim intCount As Integer = 0
-        Dim dtEMRDoctorSetting As New DataTable
+        Dim dtOtherInvgst As New DataTable
         Dim strShowDesc As String = "N"
         Dim ObjSettings As New SettingsBLL
         Try
@@ -40,10 +39,7 @@ Partial Class EMR_IPInvestigation
 
             'Consultation Details
 
-            Dim timeNow As DateTime
-            timeNow = DateTime.Now
-
-            objConsult = ipConsultBll.GetIPConsultation(Request("IpNo"), Request("pt_no"), Request("DoCode"), timeNow, hdnCVSlno.Value, hdnTRSlno.Value, DateTime.MinValue)
+            objConsult = ipConsultBll.GetIPConsultation(Request("IpNo"), Request("pt_no"), Request("DoCode"), DateTime.Now, hdnCVSlno.Value, hdnTRSlno.Value, DateTime.MinValue)
 
             hdnOpnKey.Value = objConsult.OpnKey
 
@@ -65,10 +61,10 @@ Partial Class EMR_IPInvestigation
 
                 ' Adding the column after the load gives every returned row the default "Saved"
                 ' for the grid to show.
-                Dim Status As New DataColumn
-                Status.ColumnName = "Status"
-                Status.DefaultValue = "Saved"
-                dt.Columns.Add(Status)
+                Dim statusColumn As New DataColumn
+                statusColumn.ColumnName = "Status"
+                statusColumn.DefaultValue = "Saved"
+                dt.Columns.Add(statusColumn)
                 ' Compute returns DBNull when no row matches, so & "" turns that into an empty
                 ' string and Val makes it 0. For rates 100 (Billed N) and 50 (Billed Y), unbilled
                 ' is 100 and billed is 50.
@@ -113,19 +109,19 @@ Partial Class EMR_IPInvestigation
                 ' The verbal-order load runs only when PageFrom is non-blank and VoSlno gives a
                 ' non-zero number. A non-numeric VoSlno becomes 0 through Val, so nothing is
                 ' loaded.
-                If Request("PageFrom") IsNot Nothing AndAlso Not Request("PageFrom").Trim().ToString() = "" Then
+                If Request("PageFrom") IsNot Nothing AndAlso Not Request("PageFrom").Trim() = "" Then
                     If Request("VoSlno") <> "" Then
                         _VonSlno = Val(Request("VoSlno"))
                     End If
-                    If _VonSlno <> 0 Then dt = objIpInvestigationBll.LoadInvestigationsForVerbalOrder(_VonSlno, Request("IpNo").Trim().ToString(), Request("Docode"))
+                    If _VonSlno <> 0 Then dt = objIpInvestigationBll.LoadInvestigationsForVerbalOrder(_VonSlno, Request("IpNo").Trim(), Request("Docode"))
                 End If
 
                 ' If no verbal order was loaded, dt is still the empty table created above, so
                 ' this column add and the bind still work.
-                Dim Status As New DataColumn
-                Status.ColumnName = "Status"
-                Status.DefaultValue = "Saved"
-                dt.Columns.Add(Status)
+                Dim statusColumn As New DataColumn
+                statusColumn.ColumnName = "Status"
+                statusColumn.DefaultValue = "Saved"
+                dt.Columns.Add(statusColumn)
                 lblUnbilledAmt.Text = FormatNumber(0, CInt(_decimalCount))
                 lblBilledAmt.Text = FormatNumber(0, CInt(_decimalCount))
                 txtSchemeAmount.Value = FormatNumber(0, CInt(_decimalCount))
@@ -140,10 +136,10 @@ Partial Class EMR_IPInvestigation
                     txtSchemeAmtOther.Value = Val(dt.Compute("sum(Rate)", "Scheme='I'") & "")
                 End If
             End If
-            dtEMRDoctorSetting = objIpInvestigationBll.GetAllOtherInvgst(Request("IPNo"), Request("PT_No"))
+            dtOtherInvgst = objIpInvestigationBll.GetAllOtherInvgst(Request("IPNo"), Request("PT_No"))
             ' Only the first row's INVGST is shown. A null value leaves the text area unchanged.
-            If dtEMRDoctorSetting IsNot Nothing AndAlso dtEMRDoctorSetting.Rows.Count > 0 AndAlso Not IsDBNull(dtEMRDoctorSetting.Rows(0).Item("INVGST")) Then
-                txtOtherInvgst.Value = dtEMRDoctorSetting.Rows(0).Item("INVGST")
+            If dtOtherInvgst IsNot Nothing AndAlso dtOtherInvgst.Rows.Count > 0 AndAlso Not IsDBNull(dtOtherInvgst.Rows(0).Item("INVGST")) Then
+                txtOtherInvgst.Value = dtOtherInvgst.Rows(0).Item("INVGST")
             End If
 
             CheckCreditLimit()

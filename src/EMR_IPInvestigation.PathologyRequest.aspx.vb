@@ -15,9 +15,9 @@ Partial Public Class EMR_IPInvestigation
             Dim GrdRow As GridViewRow = dropdown.NamingContainer
             Dim objInvestBll As New IPInvestigationBLL
             Dim pdcode As String = CType(GrdRow.FindControl("txtPdCode"), HtmlInputHidden).Value
-            Dim date1 As String = CType(GrdRow.FindControl("txtVisitDate"), HtmlInputHidden).Value
+            Dim visitDate As String = CType(GrdRow.FindControl("txtVisitDate"), HtmlInputHidden).Value
             Dim prslno As String = CType(GrdRow.FindControl("hdnPrSlno"), HtmlInputHidden).Value
-            sResult = objInvestBll.CheckItemBilling(pdcode.Trim, date1.ToString.Trim, Request("DoCode").Trim, Request("pt_no").Trim, prslno, 0)
+            sResult = objInvestBll.CheckItemBilling(pdcode.Trim, visitDate.Trim, Request("DoCode").Trim, Request("pt_no").Trim, prslno, 0)
             Dim sSavedPriority As String = CType(GrdRow.FindControl("hdnPriority"), HtmlInputHidden).Value
             If sResult = "Y" Then
                 dropdown.Enabled = False
@@ -240,9 +240,9 @@ Partial Public Class EMR_IPInvestigation
             End If
             If (Not _dtPathology Is Nothing) AndAlso _dtPathology.Rows.Count > 0 Then
                 If _dtPathology.Select("Pdcode='" & hidProcedureCode.Value.Replace("'", "''") & "' and ItemSlno='" & hidSerailNo.Value.Replace("'", "''") & "' ").Count > 0 Then
-                    Dim drReqType() As DataRow = _dtPathology.Select("Pdcode='" & hidProcedureCode.Value.Replace("'", "''") & "' and ItemSlno='" & hidSerailNo.Value.Replace("'", "''") & "' ")
-                    If drReqType.Count > 0 Then
-                        For Each row As DataRow In drReqType
+                    Dim drPathology() As DataRow = _dtPathology.Select("Pdcode='" & hidProcedureCode.Value.Replace("'", "''") & "' and ItemSlno='" & hidSerailNo.Value.Replace("'", "''") & "' ")
+                    If drPathology.Count > 0 Then
+                        For Each row As DataRow In drPathology
                             _dtPathology.Rows.Remove(row)
                         Next
                     End If
@@ -342,11 +342,11 @@ Partial Public Class EMR_IPInvestigation
     End Sub
     <WebMethod()>
     Public Shared Function CheckBilled(paramData As Dictionary(Of String, String)) As String
-        Dim objboll As IPInvestigationBLL = New IPInvestigationBLL()
+        Dim objBll As IPInvestigationBLL = New IPInvestigationBLL()
         Dim result As String = "N"
         Try
             If paramData("prslno") <> "" Then
-                result = objboll.CheckItemBilling(paramData("pdcode"), paramData("visitdate"), paramData("docode"), paramData("ptno"), paramData("prslno"), 0)
+                result = objBll.CheckItemBilling(paramData("pdcode"), paramData("visitdate"), paramData("docode"), paramData("ptno"), paramData("prslno"), 0)
             End If
             Return result
         Catch ex As Exception

@@ -21,9 +21,9 @@ Partial Public Class EMR_IPInvestigation
             Dim ipConsult As New IPConsultDto
             Dim genfun As New GenFunction
             Dim bllSettings As New SettingsBLL
-            Dim hospsetting As New HospitalSettingsDto
+            Dim hospsetting As HospitalSettingsDto
             Dim dtAIChk As New DataTable
-            Dim objPath As New PathologyDTO
+            Dim objPath As PathologyDTO
             Dim InvBLL As New InvestigationBLL
             Dim blnPriority As Boolean = False
 
@@ -36,10 +36,6 @@ Partial Public Class EMR_IPInvestigation
 
             For ct As Integer = 0 To grdItem.Rows.Count - 1
                 Dim ipInv = New IpInvestigationDTO
-
-                ' --- With future date request 
-                Dim procedureCode As String = DirectCast(grdItem.Rows(ct).FindControl("txtPdCode"), HtmlInputHidden).Value
-                Dim strFutreDate As String = DirectCast(grdItem.Rows(ct).FindControl("txtfuturedate"), HtmlInputText).Value
 
                 ipInv.ProcedureCode = DirectCast(grdItem.Rows(ct).FindControl("txtPdCode"), HtmlInputHidden).Value
                 ipInv.ProcedureName = DirectCast(grdItem.Rows(ct).FindControl("txtProcName"), HtmlInputHidden).Value
@@ -69,7 +65,6 @@ Partial Public Class EMR_IPInvestigation
 
                 ipInv.ItemEditted = IIf(DirectCast(grdItem.Rows(ct).FindControl("hdnStatus"), HtmlInputHidden).Value = "New", False, True)
 
-                Dim visitdate As String = DirectCast(grdItem.Rows(ct).FindControl("txtVisitDate"), HtmlInputHidden).Value.ToString().Trim()
                 If ipInv.ItemEditted Then
                     genfun.ConvertToDate(DirectCast(grdItem.Rows(ct).FindControl("txtVisitDate"), HtmlInputHidden).Value.Trim, ipInv.VisitDate, "dd/MM/yyyy hh:mm:ss tt")
                 Else
