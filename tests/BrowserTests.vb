@@ -1,6 +1,7 @@
 ''' <summary>
-''' The client half of J9 and J14 in headless Chromium (Debian's chromium and chromedriver): the
-''' clicks go through the page's own scripts and ASP.NET AJAX partial postbacks.
+''' The client half of the add prompts and the radiology checklist in headless Chromium (Debian's
+''' chromium and chromedriver): the clicks go through the page's own scripts and ASP.NET AJAX
+''' partial postbacks.
 ''' </summary>
 <TestFixture, NonParallelizable>
 Public Class BrowserTests
@@ -74,7 +75,7 @@ Public Class BrowserTests
     End Function
 
     <Test>
-    Public Sub J9_ResultPromptNoClosesItAndYesPostsTheAddThroughTheCommandButton()
+    Public Sub ResultPromptNoClosesItAndYesPostsTheAddThroughTheCommandButton()
         TestDb.AddRequest(TestDb.AddConsultation(), "L001", 120, billed:=True)
         Open()
         Add("L001")
@@ -91,7 +92,7 @@ Public Class BrowserTests
     End Sub
 
     <Test>
-    Public Sub J9_J10_IcdAlertsNoCloseAndYesAddsTheItemOrTheTemplate_AndEachAddAsksAgain()
+    Public Sub IcdAlertsNoCloseAndYesAddsTheItemOrTheTemplate_AndEachAddAsksAgain()
         TestDb.Execute("UPDATE doctor_settings SET show_proc_via_icd = true")
         TestDb.Execute("UPDATE procedure_master SET repeat_duration = 7 WHERE pd_code = 'I001'")
         TestDb.AddBill("I001", Nothing, 3)
@@ -120,7 +121,7 @@ Public Class BrowserTests
     End Sub
 
     <Test>
-    Public Sub J14_ChecklistBoxesFillTheRowsHiddenFieldsAndAreSaved()
+    Public Sub ChecklistBoxesFillTheRowsHiddenFieldsAndAreSaved()
         Open()
         Add("R002")
         Until("$('div[id*=divRadChecklist]:visible').length")

@@ -1,4 +1,4 @@
-''' <summary>Jobs J8–J15: adding to the order (with its prompts and templates), remove, future date,
+''' <summary>Adding to the order (with its prompts and templates), remove, future date,
 ''' priority, radiology checklist and pathology request form.</summary>
 <TestFixture, NonParallelizable>
 Public Class OrderingTests
@@ -35,7 +35,7 @@ Public Class OrderingTests
     End Property
 
     <Test>
-    Public Sub J8_AddingGivesANewRoutineRowWithTheRateAndNextSerial_TotalsCreditLimitChecklistAndRemarksFollow()
+    Public Sub AddingGivesANewRoutineRowWithTheRateAndNextSerial_TotalsCreditLimitChecklistAndRemarksFollow()
         TestDb.Execute("UPDATE insurance SET ip_max_limit = 100")
         TestDb.AddRequest(TestDb.AddConsultation(), "L003", 380)
         Dim page As New PageClient()
@@ -64,7 +64,7 @@ Public Class OrderingTests
     End Sub
 
     <Test>
-    Public Sub J9_EachPromptAsksAndYesAdds_AConfirmedDuplicateIsForTomorrowAndAThirdCopyIsRefused()
+    Public Sub EachPromptAsksAndYesAdds_AConfirmedDuplicateIsForTomorrowAndAThirdCopyIsRefused()
         TestDb.Execute("UPDATE doctor_settings SET show_proc_via_icd = true")
         TestDb.Execute("UPDATE procedure_master SET repeat_duration = 7 WHERE pd_code = 'L003'")
         TestDb.AddBill("L003", Nothing, 3)
@@ -110,7 +110,7 @@ Public Class OrderingTests
     End Sub
 
     <Test>
-    Public Sub J10_ATemplateAddsItsItems_SkipsUnbilledOnes_StopsAtAPromptAndResumes_AndAsksOnceForICD()
+    Public Sub ATemplateAddsItsItems_SkipsUnbilledOnes_StopsAtAPromptAndResumes_AndAsksOnceForICD()
         Dim opnKey = TestDb.AddConsultation()
         TestDb.AddRequest(opnKey, "L001", 120)
         TestDb.AddRequest(opnKey, "L002", 70, billed:=True)
@@ -151,7 +151,7 @@ Public Class OrderingTests
     End Sub
 
     <Test>
-    Public Sub J11_RemoveDropsAnUnsavedRow_MarksASavedUnbilledRowRemoved_AndKeepsABilledOne()
+    Public Sub RemoveDropsAnUnsavedRow_MarksASavedUnbilledRowRemoved_AndKeepsABilledOne()
         Dim l001 As Long
         Dim page = OpenSavedOrder(l001)
         page.Add("T001")
@@ -177,7 +177,7 @@ Public Class OrderingTests
     End Sub
 
     <Test>
-    Public Sub J12_FutureTogglesSavedAndNewUnbilledRowsBetweenNowAndTomorrow_NotABilledOne()
+    Public Sub FutureTogglesSavedAndNewUnbilledRowsBetweenNowAndTomorrow_NotABilledOne()
         Dim l001 As Long
         Dim page = OpenSavedOrder(l001)
         page.Add("T001")
@@ -199,7 +199,7 @@ Public Class OrderingTests
     End Sub
 
     <Test>
-    Public Sub J13_PriorityIsKept_UnlessTheSavedItemIsBilled_ThenItGoesBackAndLocks()
+    Public Sub PriorityIsKept_UnlessTheSavedItemIsBilled_ThenItGoesBackAndLocks()
         Dim l001 As Long
         Dim page = OpenSavedOrder(l001)
         Dim field = page.RowField("grdItem", "L003", "ddlPriority")
@@ -218,7 +218,7 @@ Public Class OrderingTests
     End Sub
 
     <Test>
-    Public Sub J14_TheRowsChecklistOpensAndItsAnswersStayWithTheRow()
+    Public Sub TheRowsChecklistOpensAndItsAnswersStayWithTheRow()
         TestDb.Execute("UPDATE procedure_master SET pd_desc = 'CT Abdomen (Patient''s Contrast)' WHERE pd_code = 'R002'")
         Dim page As New PageClient()
         page.Open()
@@ -239,7 +239,7 @@ Public Class OrderingTests
     End Sub
 
     <Test>
-    Public Sub J15_ThePathologyFormOpensBlankWithTheDiagnoses_NeedsATypeAndDetail_AndKeepsTheEntry()
+    Public Sub ThePathologyFormOpensBlankWithTheDiagnoses_NeedsATypeAndDetail_AndKeepsTheEntry()
         Dim page As New PageClient()
         page.Open()
         page.Add("L005")
@@ -273,7 +273,7 @@ Public Class OrderingTests
     End Sub
 
     <Test>
-    Public Sub J15_ASavedRequestFillsTheForm()
+    Public Sub ASavedRequestFillsTheForm()
         Dim opnKey = TestDb.AddConsultation()
         TestDb.AddRequest(opnKey, "L002", 70)
         Dim prSlno = TestDb.AddRequest(opnKey, "L005", 900)

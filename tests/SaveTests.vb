@@ -1,4 +1,4 @@
-''' <summary>Jobs J16–J18: save the order, a verbal order, and the billed-check page method.</summary>
+''' <summary>Saving the order, a verbal order, and the billed-check page method.</summary>
 <TestFixture, NonParallelizable>
 Public Class SaveTests
 
@@ -13,7 +13,7 @@ Public Class SaveTests
     End Function
 
     <Test>
-    Public Sub J16_SaveWritesTheOrderAndReloadsItAsSaved()
+    Public Sub SaveWritesTheOrderAndReloadsItAsSaved()
         Dim page As New PageClient()
         page.Open()
         page.Add("L002")
@@ -59,7 +59,7 @@ Public Class SaveTests
     End Sub
 
     <Test>
-    Public Sub J16_SaveIsRefusedWithoutItemsRemarksOrChecklistWithABadFutureDateAndAfterDischarge()
+    Public Sub SaveIsRefusedWithoutItemsRemarksOrChecklistWithABadFutureDateAndAfterDischarge()
         Dim page As New PageClient()
         page.Open()
         page.PostBack("btSave")
@@ -92,7 +92,7 @@ Public Class SaveTests
     End Sub
 
     <Test>
-    Public Sub J16_InsuredItemsOverTheCreditLimitNeedApprovalAndAChangedRateIsMarkedEdited()
+    Public Sub InsuredItemsOverTheCreditLimitNeedApprovalAndAChangedRateIsMarkedEdited()
         Dim page As New PageClient()
         page.Open()
         page.Add("L001")
@@ -120,7 +120,7 @@ Public Class SaveTests
     End Sub
 
     <Test>
-    Public Sub J17_AVerbalOrderIsSavedWithItsCallDetailsAndItsItemsLoadByItsNumber()
+    Public Sub AVerbalOrderIsSavedWithItsCallDetailsAndItsItemsLoadByItsNumber()
         Dim query = PageClient.PageQuery & "&PageFrom=VO&VOC_CALLDOCODE=D2&VOC_INSTRCTIONS=Start%20fluids&VOC_VERIFYINSTR=Read%20back" &
                     "&VOD_CALLDATE=15/12/2026%2010:30:00%20PM&DblVerifyChk=Y&DblVerifyUser=U2&EyeWitnessChk=N&EyeWitnessUser=U3"
         Dim page As New PageClient()
@@ -150,7 +150,7 @@ Public Class SaveTests
     End Sub
 
     <Test>
-    Public Sub J18_CheckBilledAnswersTheBilledStateOfASavedItem()
+    Public Sub CheckBilledAnswersTheBilledStateOfASavedItem()
         Dim opnKey = TestDb.AddConsultation()
         Dim billed = TestDb.AddRequest(opnKey, "L001", 120, billed:=True)
         Dim unbilled = TestDb.AddRequest(opnKey, "L002", 70)
